@@ -1,0 +1,20 @@
+#!/usr/bin/env bash
+# Builds the solution and runs every test assembly under Mono with xunit.console; the last line is
+# "N passed, N failed". Exits non-zero when the build or any test fails.
+set -u
+cd "$(dirname "$0")"
+dotnet build TesseraSanitaria.sln -nologo -v q -clp:ErrorsOnly || exit 1
+runner=$(ls -d "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
+. scripts/services.sh
+export HOME=$(mktemp -d)   # each run starts with an empty registry (~/.mono) and ZallaFen folder
+passed=0; failed=0; status=0
+for dll in tests/*/bin/Debug/*.Tests.dll; do
+  xml=$(mktemp)
+  mono "$runner" "$dll" -parallel none -noshadow -xml "$xml" || status=1
+  p=$(grep -o 'passed="[0-9]*"' "$xml" | head -1 | tr -dc 0-9); f=$(grep -o 'failed="[0-9]*"' "$xml" | head -1 | tr -dc 0-9)
+  [ -n "$p" ] || status=1
+  passed=$((passed + ${p:-0})); failed=$((failed + ${f:-0}))
+done
+echo "$passed passed, $failed failed"
+[ "$failed" -eq 0 ] || status=1
+exit $status
