@@ -6,12 +6,12 @@ Module basGestioneErrore
     ''' </summary>
     Public Sub GestioneErroreNet(ByVal Numero As Integer, ByVal Descrizione As String, ByVal Dadove As String, Optional ByVal SenzaMessaggio As Boolean = False)
         Dim vTesto As String
-        Dim l_clsGestioneErrore As GestioneErroreTS2025.clsGestioneErrore
+        Dim l_clsGestioneErrore As GestioneErroreTS2020.clsGestioneErrore
         Try
             Err.Number = 0
             vTesto = ""
             vTesto = "Errore: " & Numero & ", " & Descrizione & ", " & Dadove & " " & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.Revision
-            l_clsGestioneErrore = New GestioneErroreTS2025.clsGestioneErrore
+            l_clsGestioneErrore = New GestioneErroreTS2020.clsGestioneErrore
             ' When the handler returns False, the shared connection Base is closed. Errors from
             ' closing are ignored because the connection may already be closed.
             If l_clsGestioneErrore.GestioneErrore(Numero, Descrizione, Dadove, SenzaMessaggio, vTesto, False, UtenteUI, GuidProgramma) = False Then

@@ -3,10 +3,10 @@ Public Class clsGestioneErrore
     'Se DaTry e' False mostra la finestra di errore
     'Restituisce True se e' stato premuto il pulsante Si della finestra
     'oppure se DaTry e' True, False se e' stato premuto un altro pulsante
-    Public Function GestioneErrore(ByVal Numero As String, ByVal Descrizione As String, ByVal DaDove As String, ByVal DaTry As Boolean, ByVal clTestoErrore As String, ByVal BottoneNoVisibile As Boolean) As Boolean
+    Public Function GestioneErrore(ByVal Numero As String, ByVal Descrizione As String, ByVal DaDove As String, ByVal DaTry As Boolean, ByVal clTestoErrore As String, ByVal BottoneNoVisibile As Boolean, ByVal UtenteUI As String, ByVal GuidProgramma As String) As Boolean
 
         GestioneErrore = False
-        Dim sPath As String = GetSetting("TesseraSanitariaMA2020", "Costanti", "CartellaLocale", "")
+        Dim sPath As String = GetSetting("TesseraSanitariaMAMensile2024", "Costanti", "CartellaLocale", "")
 
         ' The log is written before any window appears, and a write failure only shows a message
         ' without stopping the window logic.

@@ -4,7 +4,7 @@ Imports Chilkat
 Imports ADODB
 
 
-Namespace TesseraSanitaria2020
+Namespace TesseraSanitariaMensile2024
 ''' <summary>
 ''' Imports a semicolon-separated file in two passes. The first pass checks every row and stops at
 ''' the first bad one, so nothing is written unless the whole file passes; the second pass writes

@@ -1,4 +1,4 @@
-Namespace TesseraSanitaria2020
+Namespace TesseraSanitariaMensile2024
 Public Class frmImportIniziale
     ''' <summary>
     ''' Only the three database buttons depend on settings; the CSV import and external-file send
@@ -96,7 +96,7 @@ Public Class frmImportIniziale
         '================================================================================================
         '== Import da database Jalvevio Enterprise
         '================================================================================================
-        Dim frm As New frmElencoFattureJalvevio
+        Dim frm As New frmElencoFattureAbaco
         frm.ShowDialog(Me)
         '================================================================================================
         '== Import da database Jalvevio Enterprise

@@ -1,4 +1,4 @@
-Namespace TesseraSanitaria2020
+Namespace TesseraSanitariaMensile2024
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmInputAzienda
     Inherits System.Windows.Forms.Form

@@ -1,6 +1,6 @@
 Imports ADODB
 
-Namespace TesseraSanitaria2020
+Namespace TesseraSanitariaMensile2024
 Public Class frmInputAzienda
 
     ''' <summary>
@@ -121,8 +121,8 @@ Public Class frmInputAzienda
         Dim strStampa As New frmProprietario
         Dim rec As New Recordset
         Dim varLicenzaMultiAz As Boolean
-        Dim ver As Licenza2020.Licenza
-        ver = New Licenza2020.Licenza
+        Dim ver As Licenza2026.Licenza
+        ver = New Licenza2026.Licenza
 
         'controllo licenza
         ver.ControlloLicenza()

@@ -1,6 +1,6 @@
 Imports System.IO
 
-Namespace TesseraSanitaria2020
+Namespace TesseraSanitariaMensile2024
 
 Public Class frmInvioFileEsterno
 
@@ -54,7 +54,7 @@ Public Class frmInvioFileEsterno
             Dim TrovatoDocumento As Boolean = False
             Dim TrovaPiva As Boolean = False
             Dim Piva As String = ""
-            Dim lic As New Licenza2020.Licenza
+            Dim lic As New Licenza2026.Licenza
             Dim DemoMese As Boolean
             Dim MultiAz As Boolean
             Dim rsdd As New ADODB.Recordset
@@ -113,7 +113,7 @@ Public Class frmInvioFileEsterno
                 Exit Sub
             End If
 
-            Dim leggixml As New clsFileXMLts2020.clsLeggiXML
+            Dim leggixml As New clsFileXMLts2025.clsLeggiXML
             ' Only files holding an emission date in the model year go on; for year 2020 the
             ' searched pattern is "2020-*".
             TrovatoDocumento = leggixml.CercaInfileXml(AnnoModello.ToString & "-*", txtFile.Text, "dataEmissione")
@@ -137,7 +137,7 @@ Public Class frmInvioFileEsterno
                 Exit Sub
             End If
             leggixml = Nothing
-            Dim creaFile As New clsFileXMLts2020.clsCreaFilexml
+            Dim creaFile As New clsFileXMLts2025.clsCreaFilexml
             Call creaFile.InzializzaDLL(StrConnessione, CodAnaAzienda, CartellaDtb, pathAllegati, False, True)
             nomeFile = creaFile.SalvaFileXml(False, Me.txtFile.Text)
             creaFile = Nothing

@@ -1,6 +1,6 @@
 Imports System.IO
 
-Namespace TesseraSanitaria2020
+Namespace TesseraSanitariaMensile2024
 Public Class frmLicenza
 
 
@@ -38,7 +38,7 @@ Public Class frmLicenza
     End Sub
 
     Private Sub PrimoControlloLicenza()
-        Dim registrazione As New Registrazione2020.clsRegistrazione
+        Dim registrazione As New Registrazione2025.clsRegistrazione
 
         Call registrazione.ControlloAttivazione(True)
 

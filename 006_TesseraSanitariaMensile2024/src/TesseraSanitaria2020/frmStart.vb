@@ -1,4 +1,4 @@
-Imports Registrazione2020
+Imports Registrazione2025
 Imports System.Environment
 Imports System.IO
 Namespace TesseraSanitaria2020

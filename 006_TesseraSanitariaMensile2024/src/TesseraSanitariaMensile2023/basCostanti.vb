@@ -1,5 +1,5 @@
 Imports System
-Namespace TesseraSanitariaMensile2023
+Namespace TesseraSanitariaMensile2024
 ''' <summary>
 ''' Module-level state used across the program. RiapriDTB sets Base, StrConnessione and the SQL
 ''' fragments StringaDelete and StringaBool to match the configured TipoServer.
@@ -55,7 +55,7 @@ Module basCostanti
     Public StringaDelete As String = ""
     Public Base As New ADODB.Connection
     Public CodAnaAzienda As Integer
-    Public AnnoProgramma As Integer = 2023
+    Public AnnoProgramma As Integer = 2024
     Public UtenteDemo As Boolean
     Public StrConnessione As String = ""
     Public PosFileDtbTmp As String = ""
@@ -80,17 +80,17 @@ Module basCostanti
         Dim NomeDB As String
 
 
-        TipoServer = GetSetting("TesseraSanitariaMAMensile2023", "Costanti", "TipoServer", "Microsoft SQL Server")
-        NomeServerSQL = GetSetting("TesseraSanitariaMAMensile2023", "Costanti", "NomeServerSQL", "")
-        NomeDBSQL = GetSetting("TesseraSanitariaMAMensile2023", "Costanti", "NomeDBSQL", "")
+        TipoServer = GetSetting("TesseraSanitariaMAMensile2024", "Costanti", "TipoServer", "Microsoft SQL Server")
+        NomeServerSQL = GetSetting("TesseraSanitariaMAMensile2024", "Costanti", "NomeServerSQL", "")
+        NomeDBSQL = GetSetting("TesseraSanitariaMAMensile2024", "Costanti", "NomeDBSQL", "")
 
 
         Select Case TipoServer
             Case "ACCESS"
-                NomeDB = GetSetting("TesseraSanitariaMAMensile2023", "Costanti", "Connessione", "")
+                NomeDB = GetSetting("TesseraSanitariaMAMensile2024", "Costanti", "Connessione", "")
                 ' Writing the value straight back creates the registry entry, with an empty path,
                 ' when it did not exist yet.
-                SaveSetting("TesseraSanitariaMAMensile2023", "Costanti", "Connessione", NomeDB)
+                SaveSetting("TesseraSanitariaMAMensile2024", "Costanti", "Connessione", NomeDB)
 
                 StrConnessione = "Provider=Microsoft.Jet.OLEDB.4.0;" & _
                            "Data Source=" & NomeDB & ";" & _
@@ -200,7 +200,7 @@ Module basCostanti
         Dim NewTipoServer As String
         Rora = CStr(Oraf)
 
-        NewTipoServer = GetSetting("TesseraSanitariaMAMensile2023", "Costanti", "TipoServer", "Microsoft SQL Server")
+        NewTipoServer = GetSetting("TesseraSanitariaMAMensile2024", "Costanti", "TipoServer", "Microsoft SQL Server")
 
         Select Case NewTipoServer
 
@@ -222,7 +222,7 @@ Module basCostanti
 
         DQ = CStr(DataVB)
 
-        NewTipoServer = GetSetting("TesseraSanitariaMAMensile2023", "Costanti", "TipoServer", "Microsoft SQL Server")
+        NewTipoServer = GetSetting("TesseraSanitariaMAMensile2024", "Costanti", "TipoServer", "Microsoft SQL Server")
 
         Select Case NewTipoServer
 

@@ -1,6 +1,6 @@
-Imports TesseraSanitariaMensile2023.basGestioneErrore
+Imports TesseraSanitariaMensile2024.basGestioneErrore
 
-Namespace TesseraSanitariaMensile2023
+Namespace TesseraSanitariaMensile2024
 Module basCripta
 
     ''' <summary>

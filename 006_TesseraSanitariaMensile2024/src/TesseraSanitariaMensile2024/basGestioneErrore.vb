@@ -8,7 +8,7 @@ Module basGestioneErrore
             'Valorizzazione della variabile DESCRI con la descrizione dell'errore
             DESCRI = "Errore: " & Numero & ", " & Descrizione & ", " & Dadove & " " & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.Revision
 
-            Dim GestErr As GestioneErroreTSMensile2024.clsGestioneErrore = New GestioneErroreTSMensile2024.clsGestioneErrore
+            Dim GestErr As GestioneErroreTS2020.clsGestioneErrore = New GestioneErroreTS2020.clsGestioneErrore
 
             If GestErr.GestioneErrore(CStr(Numero), Descrizione, Dadove, SenzaMessaggio, DESCRI, True, UtenteUI, GuidProgramma) = False Then
                 Try

@@ -1,6 +1,6 @@
 Option Compare Text
 
-Imports RegistrazioneMensile2024.clsRegistrazione
+Imports Registrazione2025.clsRegistrazione
 Imports System.Globalization
 Imports System.Threading
 
@@ -195,7 +195,7 @@ Public NotInheritable Class frmStart
 
     Private Sub PrimoControlloLicenza()
 
-        Dim mmRegistrazione As New RegistrazioneMensile2024.clsRegistrazione
+        Dim mmRegistrazione As New Registrazione2025.clsRegistrazione
 
         mmRegistrazione.ControlloAttivazione(False)
         Cursor.Current = Cursors.Default
