@@ -138,7 +138,7 @@ Public Class frmInvioFileEsterno
             End If
             leggixml = Nothing
             Dim creaFile As New clsFileXMLts2025.clsCreaFilexml
-            Call creaFile.InzializzaDLL(StrConnessione, CodAnaAzienda, CartellaDtb, pathAllegati, False, True)
+            Call creaFile.InzializzaDLL(StrConnessione, CodAnaAzienda, CartellaDtb, pathAllegati, False, True, UtenteUI, GuidProgramma)
             nomeFile = creaFile.SalvaFileXml(False, Me.txtFile.Text)
             creaFile = Nothing
 

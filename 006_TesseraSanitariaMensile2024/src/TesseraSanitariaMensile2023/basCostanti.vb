@@ -56,6 +56,8 @@ Module basCostanti
     Public Base As New ADODB.Connection
     Public CodAnaAzienda As Integer
     Public AnnoProgramma As Integer = 2024
+    Public AnnoModello As Integer = AnnoProgramma
+    Public CartellaDtb As String
     Public UtenteDemo As Boolean
     Public StrConnessione As String = ""
     Public PosFileDtbTmp As String = ""
@@ -217,7 +219,7 @@ Module basCostanti
     ''' Date-only version of Rora. For example, 5 March 2023 gives '2023/03/05' for SQL Server and
     ''' #03/05/2023# for Access.
     ''' </summary>
-    Public Function DQ(ByVal DataVB As Date) As String
+    Public Function DQ(ByVal DataVB As Date, Optional ByVal Formato As String = "MM/dd/yyyy", Optional ByVal TipoServer As String = "") As String
         Dim NewTipoServer As String
 
         DQ = CStr(DataVB)
@@ -230,7 +232,7 @@ Module basCostanti
                 DQ = "'" & Format(DataVB, "yyyy/MM/dd") & "'"
 
             Case "ACCESS"
-                DQ = "#" & Format(DataVB, "MM/dd/yyyy") & "#"
+                DQ = "#" & Format(DataVB, Formato) & "#"
 
         End Select
     End Function

@@ -1,6 +1,9 @@
 Imports System.IO
 Namespace TesseraSanitariaMensile2024
 Module basGestioneErrore
+    Public Enum TypeErrore
+        Applicazione
+    End Enum
     Public Sub GestioneErroreNet(Numero As Integer, Descrizione As String, Dadove As String, Optional ByVal SenzaMessaggio As Boolean = False)
         Try
             Err.Number = 0

@@ -1,0 +1,8 @@
+Namespace TesseraSanitariaMensile2024
+''' <summary>
+''' Bare declaration, written by its own issue.
+''' </summary>
+Public Class frmScaricaRicevute
+    Inherits Form
+End Class
+End Namespace

@@ -1,0 +1,11 @@
+#!/usr/bin/env bash
+# Starts the program as a user does: builds it when it isn't built, creates the database on first
+# start (scripts/install-db.sh), gives it a display (Xvfb when there is none) and the stand-in servers,
+# then runs it under Mono with MONO_IOMAP=all.
+set -u
+cd "$(dirname "$0")"
+exe=006_TesseraSanitariaMensile2024/src/bin/Debug/TesseraSanitariaMensile2024.exe
+[ -f "$exe" ] || dotnet build TesseraSanitaria.sln -nologo -v q -clp:ErrorsOnly || exit 1
+scripts/install-db.sh || exit 1
+. scripts/services.sh
+exec mono "$exe" "$@"
