@@ -19,10 +19,10 @@ Module basCripta
             Dim rsaService As New System.Security.Cryptography.RSACryptoServiceProvider
             Dim keyCipher As Byte()
             Dim byteConverter As New System.Text.UnicodeEncoding()
-            Dim myCert As New System.Security.Cryptography.X509Certificates.X509Certificate2
+            Dim myCert As System.Security.Cryptography.X509Certificates.X509Certificate2
 
             'Import the certificate
-            myCert.Import(System.Windows.Forms.Application.StartupPath & "\SanitelCF.cer")
+            myCert = New System.Security.Cryptography.X509Certificates.X509Certificate2(System.Windows.Forms.Application.StartupPath & "\SanitelCF.cer")
 
             'get the public key
             rsaService = myCert.PublicKey.Key()
