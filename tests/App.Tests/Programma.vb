@@ -27,6 +27,7 @@ Public Module Programma
         SaveSetting("TesseraSanitariaMAMensile2024", "Costanti", "CartellaLocale", pathAllegati)
         SaveSetting("TesseraSanitariaMAMensile2024", "Costanti", "CartellaDownload", CartellaDownload)
         SaveSetting("TesseraSanitariaMAMensile2024", "Costanti", "Connessione", InstallaDatabase(cartella))
+        SaveSetting("TesseraSanitariaMAMensile2023", "Costanti", "Connessione", "")   ' no previous year's database
         ' The program reads SanitelCF.cer beside its executable, here the test runner.
         Dim cer = IO.Path.Combine(Application.StartupPath, "SanitelCF.cer")
         If Not IO.File.Exists(cer) Then IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SanitelCF.cer"), cer)
