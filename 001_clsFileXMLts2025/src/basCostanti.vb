@@ -17,13 +17,20 @@ Module basCostanti
     Public NomeFileXmlFinale As String = ""
 
     ''' <summary>
-    ''' Opens a file or link with the program the system associates with it.
+    ''' Opens a file or link with the program the system associates with it; where the shell opens
+    ''' none (under Mono, for any document or link), xdg-open opens it, with "/" for "\".
     ''' </summary>
     Public Sub ApriLink(ByVal ILink As String)
         Dim ChiamaProc As New System.Diagnostics.Process
         ChiamaProc.StartInfo.FileName = ILink
         ChiamaProc.StartInfo.UseShellExecute = True
-        ChiamaProc.Start()
+        Try
+            ChiamaProc.Start()
+        Catch ex As System.ComponentModel.Win32Exception
+            ChiamaProc.StartInfo.FileName = "xdg-open"
+            ChiamaProc.StartInfo.Arguments = """" & Replace(ILink, "\", "/") & """"
+            ChiamaProc.Start()
+        End Try
     End Sub
 
 End Module

@@ -34,7 +34,7 @@ Module basGestioneErrore
         Dim FileV As IO.StreamWriter
         Dim Alfa As String
         Dim DirDati As String
-        DirDati = GetSetting("TesseraSanitariaMA2025", "Costanti", "CartellaLocale")
+        DirDati = GetSetting("TesseraSanitariaMAMensile2024", "Costanti", "CartellaLocale")
         Alfa = DirDati
         Try
             Try

@@ -18,7 +18,7 @@ Public Class clsCreaFilexml
     Public Sub InzializzaDLL(ByVal mBaseConnStr As String, ByVal mCodAnaAzienda As Long, ByVal mCartellaDtb As String, ByVal mPathAlllegati As String, ByVal perASL As Boolean, mValidaFileXML As Boolean, ByVal mUtenteUI As String, ByVal mGuidProgramma As String)
         Dim forazValidazione As String
         Try
-            forazValidazione = GetSetting("TesseraSanitariaMA2025", "Costanti", "ForzaVal")
+            forazValidazione = GetSetting("TesseraSanitariaMAMensile2024", "Costanti", "ForzaVal")
             UtenteUI = mUtenteUI
             GuidProgramma = mGuidProgramma
             If Base.State = 0 Then

@@ -32,6 +32,9 @@ Public Module Programma
         Dim cer = IO.Path.Combine(Application.StartupPath, "SanitelCF.cer")
         If Not IO.File.Exists(cer) Then IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SanitelCF.cer"), cer)
         RiapriDTB()
+        ' Part 001 keeps the connection it opened first (InzializzaDLL opens it only when closed): a fresh start has none.
+        Dim libreria = CType(GetType(clsFileXMLts2025.clsCreaFilexml).Assembly.GetType("clsFileXMLts2025.basCostanti").GetField("Base").GetValue(Nothing), ADODB.Connection)
+        If libreria.State = 1 Then libreria.Close()
         If converti Then Assert.True(Conversioni())
         Return cartella
     End Function
