@@ -35,7 +35,10 @@ Public Module Programma
         ' Part 001 keeps the connection it opened first (InzializzaDLL opens it only when closed): a fresh start has none.
         Dim libreria = CType(GetType(clsFileXMLts2025.clsCreaFilexml).Assembly.GetType("clsFileXMLts2025.basCostanti").GetField("Base").GetValue(Nothing), ADODB.Connection)
         If libreria.State = 1 Then libreria.Close()
-        If converti Then Assert.True(Conversioni())
+        Using d As New Dialoghi()
+            If converti Then Assert.True(Conversioni())
+            Assert.Empty(d.Messaggi)
+        End Using
         Return cartella
     End Function
 

@@ -1,8 +1,8 @@
 ''' <summary>
 ''' Test helper: answers, in order, the modal dialogs that the code under test opens on the test's thread.
 ''' Each answer is the caption or the name of the button to press (a message box's "Yes", "No", "OK" or a
-''' form's "Yes_Button"), or an Action(Of Form) for any other dialog. Without an answer left it presses "OK"
-''' or "No", else closes the dialog. The texts seen (message box text, or form name) are kept in order.
+''' form's "Yes_Button"), or an Action(Of Form) for any other dialog. Without an answer left it presses "OK",
+''' the error dialog's "Yes_Button" (go on) or "No", else closes the dialog. The texts seen (message box text, or form name) are kept in order.
 ''' </summary>
 Public NotInheritable Class Dialoghi
     Implements IDisposable
@@ -32,7 +32,7 @@ Public NotInheritable Class Dialoghi
                 Continue For
             End If
             Dim b = Bottone(f, CStr(r))
-            If r Is Nothing AndAlso b Is Nothing Then b = If(Bottone(f, "OK"), Bottone(f, "No"))
+            If r Is Nothing AndAlso b Is Nothing Then b = If(Bottone(f, "OK"), If(Bottone(f, "Yes_Button"), Bottone(f, "No")))
             If b IsNot Nothing Then b.PerformClick() Else f.Close()
         Next
     End Sub
