@@ -486,7 +486,7 @@ Partial Class frmInputAzienda
         Me.MinimumSize = New System.Drawing.Size(630, 438)
         Me.Name = "frmInputAzienda"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
-        Me.Text = "Sistema tessera sanitaria 2020"
+        Me.Text = "Sistema tessera sanitaria " & AnnoProgramma
         CType(Me.UiGroupBox1, System.ComponentModel.ISupportInitialize).EndInit()
         Me.UiGroupBox1.ResumeLayout(False)
         CType(Me.rptcLista, System.ComponentModel.ISupportInitialize).EndInit()

@@ -142,7 +142,7 @@ Module basCostanti
 
     ''' <summary>
     ''' Opens a file or URL with its associated program through the shell. If that throws, e.g. when
-    ''' no association exists, it shows the Windows "Open with" dialog instead. Exceptions from that
+    ''' no association exists (under Mono, for any document or link), xdg-open opens it, with "/" for "\". Exceptions from that
     ''' fallback are not caught here.
     ''' </summary>
     Public Sub ApriLink(ByVal ILink As String) '"C:\windows"
@@ -156,9 +156,9 @@ Module basCostanti
             ChiamaProc.Start()
 
         Catch ex As Exception
-            ChiamaProc.StartInfo.FileName = "rundll32.exe"
+            ChiamaProc.StartInfo.FileName = "xdg-open"
 
-            ChiamaProc.StartInfo.Arguments = "shell32.dll,OpenAs_RunDLL " & ILink
+            ChiamaProc.StartInfo.Arguments = """" & Replace(ILink, "\", "/") & """"
             ChiamaProc.Start()
 
 
