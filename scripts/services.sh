@@ -1,6 +1,7 @@
 # Sourced by test.sh and start.sh: a display (Xvfb :99 unless DISPLAY already answers) and the
 # stand-in servers on 127.0.0.1:8765, each started only when not already running.
 export MONO_IOMAP=all
+export LANG=it_IT.UTF-8   # the program reads and writes dates and numbers as an Italian system does
 export TEMP="${TEMP:-${TMPDIR:-/tmp}}"   # the program unzips and writes its XML under %TEMP%
 if [ -z "${DISPLAY:-}" ] || ! xdpyinfo >/dev/null 2>&1; then
   export DISPLAY=:99
