@@ -213,7 +213,7 @@ namespace ADODB
                     var row = new object[n];
                     for (int i = 0; i < n; i++) row[i] = Jet.Get(r, i + skip);
                     list.Add(row);
-                    if (skip == 1) rowids.Add(r.GetInt64(0));
+                    if (skip == 1) rowids.Add(r.IsDBNull(0) ? 0 : r.GetInt64(0));   // an aggregate over no rows has no rowid
                 }
             }
             Fields = new Fields();
