@@ -10,7 +10,7 @@ export HOME=$(mktemp -d)   # each run starts with an empty registry (~/.mono) an
 passed=0; failed=0; status=0
 for dll in tests/*/bin/Debug/*.Tests.dll; do
   xml=$(mktemp)
-  timeout 1800 mono "$runner" "$dll" -parallel none -noshadow -xml "$xml" || status=1   # a hung dialog fails the run
+  timeout 1800 mono "$runner" "$dll" -parallel none -noshadow -xml "$xml" </dev/null || status=1   # a hung dialog fails the run
   p=$(grep -o 'passed="[0-9]*"' "$xml" | head -1 | tr -dc 0-9); f=$(grep -o 'failed="[0-9]*"' "$xml" | head -1 | tr -dc 0-9)
   [ -n "$p" ] || status=1
   passed=$((passed + ${p:-0})); failed=$((failed + ${f:-0}))

@@ -68,7 +68,7 @@ Public Class frmImportCSV
         Try
             Dim myCsv As New Chilkat.Csv
             Dim strFileName As String
-            Dim UltimaPath As String = GetSetting("TesseraSanitariaMA2020", "Costanti", "UltimaPath", "")
+            Dim UltimaPath As String = GetSetting("TesseraSanitariaMAMensile2024", "Costanti", "UltimaPath", "")
             Dim righa As Integer
             Dim NumRighe As Integer
             Dim Success As Boolean
@@ -80,9 +80,9 @@ Public Class frmImportCSV
 
             Dim passo As Short = 1
             Dim MsgBoxR As MsgBoxResult
-            Dim CartellaLocale As String = GetSetting("TesseraSanitariaMA2020", "Costanti", "CartellaLocale", "")
+            Dim CartellaLocale As String = GetSetting("TesseraSanitariaMAMensile2024", "Costanti", "CartellaLocale", "")
 
-            Dim DataProtocollo As String = GetSetting("TesseraSanitariaMA2020", "Costanti", "DataProtocolloImport", "")
+            Dim DataProtocollo As String = GetSetting("TesseraSanitariaMAMensile2024", "Costanti", "DataProtocolloImport", "")
             Dim PROT As String = ""
 
             ' This list is never shown. It only records which document headers already had their
@@ -142,7 +142,7 @@ Public Class frmImportCSV
                 End If
             End If
 
-            SaveSetting("TesseraSanitariaMA2020", "Costanti", "UltimaPath", Path.GetDirectoryName(strFileName))
+            SaveSetting("TesseraSanitariaMAMensile2024", "Costanti", "UltimaPath", Path.GetDirectoryName(strFileName))
 
             NumRighe = myCsv.NumRows
 
@@ -222,15 +222,14 @@ Public Class frmImportCSV
                     End Select
                 End If
 
-                If CDate(FormatDateTime(myCsv.GetCell(righa, 3), DateFormat.ShortDate)) < CDate("01/01/2019") Then
-                    MsgBox("La data di pagamento non può essere inferiore alla data 01/01/2019  riga " & righa + passo, MsgBoxStyle.Information, "Controllo file: " & NomeCampo)
+                If CDate(FormatDateTime(myCsv.GetCell(righa, 3), DateFormat.ShortDate)) < DateSerial(AnnoModello, 1, 1) Then
+                    MsgBox("La data di pagamento non può essere inferiore alla data 01/01/" & AnnoModello & "  riga " & righa + passo, MsgBoxStyle.Information, "Controllo file: " & NomeCampo)
                     Exit Try
                 End If
 
-                ' The payment year is fixed in code and does not follow AnnoModello, which only
-                ' limits the issue date.
-                If Year(CDate(myCsv.GetCell(righa, 3))) <> 2019 Then
-                    MsgBox("L'anno della data di pagamento non può essere diverso dall'anno 2019  riga " & righa + passo, MsgBoxStyle.Information, "Controllo file: " & NomeCampo)
+                ' The payment year must be AnnoModello, which also limits the issue date.
+                If Year(CDate(myCsv.GetCell(righa, 3))) <> AnnoModello Then
+                    MsgBox("L'anno della data di pagamento non può essere diverso dall'anno " & AnnoModello & "  riga " & righa + passo, MsgBoxStyle.Information, "Controllo file: " & NomeCampo)
                     Exit Try
                 End If
                 If CDate(FormatDateTime(myCsv.GetCell(righa, 0), DateFormat.ShortDate)) < CDate("01/01/2014") Then
