@@ -82,6 +82,7 @@ Partial Class frmRaccordoParcellazione
         Me.gvSpeseD.GridControl = Me.grSpese
         Me.gvSpeseD.Name = "gvSpeseD"
         Me.gvSpeseD.OptionsBehavior.ImmediateUpdateRowPosition = False
+        Me.gvSpeseD.OptionsSelection.MultiSelect = True
         Me.gvSpeseD.OptionsView.ShowGroupPanel = False
         Me.gvSpeseD.OptionsView.ShowIndicator = False
         '
