@@ -73,7 +73,7 @@ Public Class frmElenco
             ' is 0). Inserting or moving a column before it makes them open or delete a different
             ' record.
             Cmd.CommandText = "SELECT PIVA, DATAEMISSIONE, DISPOSITIVO, NUMDOCUMENTO, DATAPAGAMENTO, flagpagamentoanticipato, flagOperazione, cfCittadino, NTESTATA, tipoSpesa, flagTipoSpesa, IMPORTO, Ntestataspesa, PROTOCOLLO, ANOMALIA, AliquotaIva, naturaIVA, pagamentoTracciatonew FROM DOCUMENTICONSPESA " &
-                              "WHERE DOCUMENTOSPESA.CODICEAZ=" & CodAnaAzienda & Tmp
+                              "WHERE CODICEAZ=" & CodAnaAzienda & Tmp
             With Query
                 .SelectCommand = Cmd
                 Genera = New OleDb.OleDbCommandBuilder(Query)
