@@ -35,22 +35,18 @@ namespace ADODB
         /// <summary>Jet SQL to SQLite SQL.</summary>
         public static string Translate(string sql, SqliteConnection db)
         {
-            // A query on a single view sees the names of the view's own tables, as Jet does: "SELECT x FROM
-            // DOCUMENTICONSPESA WHERE DOCUMENTOSPESA.CODICEAZ=1" reads CODICEAZ of the view.
-            Match v = Regex.Match(sql, @"^\s*SELECT\s.*?\sFROM\s+\[?(\w+)\]?(?:\s+(?:WHERE|ORDER)\s.*)?\s*;?\s*$", I);
-            string view = v.Success && Kind(db, v.Groups[1].Value) == "view" ? v.Groups[1].Value : null;
             var sb = new StringBuilder();
             int last = 0;
             foreach (Match t in Token.Matches(sql))
             {
-                sb.Append(Code(sql.Substring(last, t.Index - last), view));
+                sb.Append(Code(sql.Substring(last, t.Index - last)));
                 string s = t.Value, inner = s.Substring(1, s.Length - 2);
                 if (s[0] == '[') s = "\"" + inner + "\"";
                 else if (s[0] == '#') s = "'" + Text(DateTime.Parse(inner, CultureInfo.InvariantCulture)) + "'";
                 sb.Append(s);
                 last = t.Index + t.Length;
             }
-            sb.Append(Code(sql.Substring(last), view));
+            sb.Append(Code(sql.Substring(last)));
             string r = sb.ToString().Trim().TrimEnd(';');
             Match m = Regex.Match(r, @"^SELECT\s+(DISTINCT\s+)?TOP\s+(\d+)\s+", I);
             if (m.Success) r = "SELECT " + m.Groups[1].Value + r.Substring(m.Length) + " LIMIT " + m.Groups[2].Value;
@@ -59,14 +55,12 @@ namespace ADODB
             return r;
         }
 
-        static string Code(string s, string view)
+        static string Code(string s)
         {
             s = Regex.Replace(s, @"\bDELETE\s+\*\s*FROM\b", "DELETE FROM", I);
             s = Regex.Replace(s, @"\bTrue\b", "-1", I);
             s = Regex.Replace(s, @"\bFalse\b", "0", I);
             s = Regex.Replace(s, @"\bLEN\s*\(", "LENGTH(", I);
-            if (view != null)
-                s = Regex.Replace(s, @"\b(?!" + view + @"\.)[A-Za-z_]\w*\.(?=[A-Za-z_*])", "", I);
             return s;
         }
 

@@ -44,10 +44,10 @@ Public Class frmImportCSV
 
                 rsd = New ADODB.Recordset
                 ' The aliases become the sample file's column captions. Their order and count (13
-                ' columns) match the column indexes the import reads.
-                rsd.Open("SELECT  idDocumentoFiscale.dataEmissione AS [Data Emissione], NumDOcumentoFiscale.dispositivo AS [Nr dispositivo], NumDOcumentoFiscale.NumDocumento AS [Nr documento], " & _
-                         "documentoSpesa.dataPagamento AS [Data Pagamento], documentoSpesa.flagPagamentoAnticipato AS [Pagamento Anticipato], documentoSpesa.flagOperazione as [Operazione], documentoSpesa.cfCittadinoCRY AS [Codice Fiscale cittadino]," & _
-                         " tipoSpesa as [Spesa], flagTipoSpesa as [Tipo], Importo, idDocumentoFiscale.dataEmissione AS [Rimborso Data Emissione], NumDOcumentoFiscale.dispositivo AS [Rimborso Nr dispositivo], NumDOcumentoFiscale.NumDocumento AS [Rimborso Nr documento]" & _
+                ' columns) match the column indexes the import reads. The columns are the view's own.
+                rsd.Open("SELECT  dataEmissione AS [Data Emissione], dispositivo AS [Nr dispositivo], NumDocumento AS [Nr documento], " & _
+                         "dataPagamento AS [Data Pagamento], flagPagamentoAnticipato AS [Pagamento Anticipato], flagOperazione as [Operazione], cfCittadinoCRY AS [Codice Fiscale cittadino]," & _
+                         " tipoSpesa as [Spesa], flagTipoSpesa as [Tipo], Importo, dataEmissione AS [Rimborso Data Emissione], dispositivo AS [Rimborso Nr dispositivo], NumDocumento AS [Rimborso Nr documento]" & _
                          " FROM DOCUMENTICONSPESA WHERE NTESTATA=-1", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
 
                 CreaFileCSV(rsd, PathSalva & NomeFile, Me, PathSalva & NomeFile, True, False)
