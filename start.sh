@@ -8,4 +8,6 @@ exe=006_TesseraSanitariaMensile2024/src/bin/Debug/TesseraSanitariaMensile2024.ex
 [ -f "$exe" ] || dotnet build TesseraSanitaria.sln -nologo -v q -clp:ErrorsOnly || exit 1
 scripts/install-db.sh || exit 1
 . scripts/services.sh
+# The update check starts PathLiveUpdate & "SyveTec.exe": unless set, the updater stand-in's build folder.
+csharp -e 'var k = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(@"Software\VB and VBA Program Settings\ZallaFenLiveUpdate\Costanti"); if (k.GetValue("PathLiveUpdate") == null) k.SetValue("PathLiveUpdate", "'"$PWD"'/stubs/SyveTec/bin/Debug/");'
 exec mono "$exe" "$@"
