@@ -5,7 +5,7 @@
 set -u
 cd "$(dirname "$0")"
 exe=006_TesseraSanitariaMensile2024/src/bin/Debug/TesseraSanitariaMensile2024.exe
-[ -f "$exe" ] || dotnet build TesseraSanitaria.sln -nologo -v q -clp:ErrorsOnly || exit 1
+[ -f "$exe" ] || dotnet build TesseraSanitaria.slnx -nologo -v q -clp:ErrorsOnly || exit 1
 scripts/install-db.sh || exit 1
 . scripts/services.sh
 # The update check starts PathLiveUpdate & "SyveTec.exe": unless set, the updater stand-in's build folder.

@@ -3,7 +3,7 @@
 # "N passed, N failed". Exits non-zero when the build or any test fails.
 set -u
 cd "$(dirname "$0")"
-dotnet build TesseraSanitaria.sln -nologo -v q -clp:ErrorsOnly || exit 1
+dotnet build TesseraSanitaria.slnx -nologo -v q -clp:ErrorsOnly || exit 1
 runner=$(ls -d "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 . scripts/services.sh
 export HOME=$(mktemp -d)   # each run starts with an empty registry (~/.mono) and ZallaFen folder
