@@ -1,30 +1,14 @@
 Namespace TesseraSanitariaMensile2024
 ''' <summary>
-''' The invoices of the company in Mondo Abaco Gestionale (its database from its registry
-''' connection): the checked ones are imported as documents; Raccordo sets each article's expense type.
+''' The invoices of the company in Mondo Abaco Gestionale, listed and imported as frmElencoFattureParcellazione does.
 ''' </summary>
 Public Class frmElencoFattureGestionale
-    Dim BaseMag As New ADODB.Connection
-    Dim CodAz As Object
+    Inherits frmElencoFattureParcellazione
 
-    Private Sub frmElencoFattureGestionale_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        CodAz = ApriAltroProgramma("Gestionale", BaseMag, grFatture)
-    End Sub
-
-    Private Sub cmdRaccordo_Click(sender As Object, e As EventArgs) Handles cmdRaccordo.Click
-        ApriRaccordo(Me, BaseMag, CodAz, False, "Raccordo prestazioni Gestionale")
-    End Sub
-
-    Private Sub cmdImporta_Click(sender As Object, e As EventArgs) Handles cmdImporta.Click
-        ImportaFatture(Me, BaseMag, CodAz, gvFatture, PBar)
-    End Sub
-
-    Private Sub cmdEsci_Click(sender As Object, e As EventArgs) Handles cmdEsci.Click
-        Me.Close()
-    End Sub
-
-    Private Sub frmElencoFattureGestionale_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
-        ChiudiAltroProgramma(BaseMag)
+    Public Sub New()
+        Programma = "Gestionale"
+        TitoloRaccordo = "Raccordo prestazioni Gestionale"
+        Me.Text = "Importa da Mondo Abaco Gestionale"
     End Sub
 End Class
 End Namespace

@@ -2,17 +2,21 @@ Namespace TesseraSanitariaMensile2024
 ''' <summary>
 ''' The invoices of the company in Mondo Abaco Parcellazione (its database from its registry
 ''' connection): the checked ones are imported as documents; Raccordo sets each article's expense type.
+''' The lists of the other programs inherit it, naming their program.
 ''' </summary>
 Public Class frmElencoFattureParcellazione
     Dim BaseMag As New ADODB.Connection
     Dim CodAz As Object
+    Protected Programma As String = "Parcellazione"
+    Protected TitoloRaccordo As String = "Raccordo prestazioni Parcellazione"
+    Protected CodiceTesto As Boolean = False
 
     Private Sub frmElencoFattureParcellazione_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        CodAz = ApriAltroProgramma("Parcellazione", BaseMag, grFatture)
+        CodAz = ApriAltroProgramma(Programma, BaseMag, grFatture)
     End Sub
 
     Private Sub cmdRaccordo_Click(sender As Object, e As EventArgs) Handles cmdRaccordo.Click
-        ApriRaccordo(Me, BaseMag, CodAz, False, "Raccordo prestazioni Parcellazione")
+        ApriRaccordo(Me, BaseMag, CodAz, CodiceTesto, TitoloRaccordo)
     End Sub
 
     Private Sub cmdImporta_Click(sender As Object, e As EventArgs) Handles cmdImporta.Click
