@@ -7,6 +7,10 @@ dotnet build TesseraSanitaria.slnx -nologo -v q -clp:ErrorsOnly || exit 1
 runner=$(ls -d "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 . scripts/services.sh
 export HOME=$(mktemp -d)   # each run starts with an empty registry (~/.mono) and ZallaFen folder
+# The logs the program opens through xdg-open go to a program that does nothing: no editor is left open.
+mkdir -p "$HOME/.config" "$HOME/.local/share/applications"
+printf '[Desktop Entry]\nType=Application\nName=nulla\nExec=true %%f\n' > "$HOME/.local/share/applications/nulla.desktop"
+printf '[Default Applications]\ntext/plain=nulla.desktop\n' > "$HOME/.config/mimeapps.list"
 passed=0; failed=0; status=0
 for dll in tests/*/bin/Debug/*.Tests.dll; do
   xml=$(mktemp)
