@@ -208,26 +208,6 @@ Public Class AziendeTests
     End Sub
 
     <Fact>
-    Public Sub ImportaAbilitaIPulsantiSecondoISettaggi()
-        Avvia()
-        Azienda("Studio Verdi")
-        SaveSetting("AbaAziendale", "Costanti", "CartellaStampe", "")
-        SaveSetting("Fatturazione", "Costanti", "Connessione", "Gestionale.mdb")
-        SaveSetting("Parcellazione", "Costanti", "Connessione", "")
-        Dim abilitati As Boolean() = Nothing
-        Dim leggi As Action(Of Form) = Sub(f)
-            Dim i = DirectCast(f, frmImportIniziale)
-            abilitati = {i.cmbImportMAA.Enabled, i.cmbImportMAG.Enabled, i.cmbImportMAP.Enabled, i.cmdImportCSV.Enabled}
-            f.Close()
-        End Sub
-        Using l = Lista(), d As New Dialoghi(leggi)
-            l.cmbImporta.PerformClick()
-        End Using
-        SaveSetting("Fatturazione", "Costanti", "Connessione", "")
-        Assert.Equal({False, True, False, True}, abilitati)
-    End Sub
-
-    <Fact>
     Public Sub LinkEPdfSiApronoConXdgOpen()
         Avvia()
         Dim registro = IO.Path.GetTempFileName()

@@ -183,4 +183,29 @@ Public Class ImportazioniTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ImportaAbilitaGestionaleEdEnterpriseSulleLoroConnessioniEApronoLeFatture()
+        Avvia()
+        NuovaAzienda()
+        SaveSetting("Gestionale", "Costanti", "Connessione", "")
+        SaveSetting("AbacoUI", "Costanti", "Connessione", "")
+        Using i As New frmImportIniziale
+            i.Show()
+            Assert.False(i.cmbImportMAG.Enabled OrElse i.cmbImportMAA.Enabled)
+        End Using
+        AltroProgramma("Gestionale")
+        AltroProgramma("AbacoUI")
+        Dim elenchi As New List(Of String)
+        Dim conta As Action(Of Form) = Sub(f)
+            elenchi.Add(f.GetType().Name & " " & DirectCast(f, frmElencoFattureParcellazione).gvFatture.RowCount)
+            f.Close()
+        End Sub
+        Using i As New frmImportIniziale, d As New Dialoghi(conta, conta)
+            i.Show()
+            i.cmbImportMAG.PerformClick()
+            i.cmbImportMAA.PerformClick()
+        End Using
+        Assert.Equal({"frmElencoFattureGestionale 3", "frmElencoFattureAbaco 3"}, elenchi)
+    End Sub
+
 End Class

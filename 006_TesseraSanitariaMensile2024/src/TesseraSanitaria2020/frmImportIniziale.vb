@@ -17,17 +17,16 @@ Public Class frmImportIniziale
 
             ' GetSetting reads the per-user VB program settings; the "" default makes a missing
             ' key count as not configured.
-            Dim strPath As String = GetSetting("AbaAziendale", "Costanti", "CartellaStampe", "")
-            Dim strConnFT As String = GetSetting("Fatturazione", "Costanti", "Connessione", "")
+            Dim strPath As String = GetSetting("AbacoUI", "Costanti", "Connessione", "")
+            Dim strConnFT As String = GetSetting("Gestionale", "Costanti", "Connessione", "")
             Dim strConnPA As String = GetSetting("Parcellazione", "Costanti", "Connessione", "")
 
-            ' The enterprise import is gated on the print-folder path of AbaAziendale, not on a
-            ' connection string.
+            ' The enterprise import is gated on the AbacoUI connection.
             If Len(strPath) > 0 Then
                 cmbImportMAA.Enabled = True
             End If
 
-            ' The Gestionale import uses the Fatturazione connection.
+            ' The Gestionale import uses the Gestionale connection.
             If Len(strConnFT) > 0 Then
                 cmbImportMAG.Enabled = True
             End If
