@@ -512,7 +512,8 @@ namespace DevExpress.XtraGrid.Views.Grid
         internal void Attach(DataGridView t)
         {
             t.CellFormatting += OnCellFormatting;
-            t.SelectionChanged += (s, e) => { if (CheckColumn != null) t.InvalidateColumn(CheckColumn.Index); };
+            t.SelectionChanged += (s, e) => { if (CheckColumn != null) foreach (DataGridViewRow r in t.Rows) r.Cells[CheckColumn.Index].Value = r.Selected; };
+            t.CellPainting += OnCellPainting;
             t.RowPostPaint += OnRowPostPaint;
         }
 
@@ -588,9 +589,19 @@ namespace DevExpress.XtraGrid.Views.Grid
             {
                 bool first = StartsGroup(r.Index);
                 r.Height = t.RowTemplate.Height + (first ? GroupBand : 0);
-                r.DefaultCellStyle.Padding = new Padding(0, first ? GroupBand : 0, 0, 0);
             }
             t.Invalidate();
+        }
+
+        /// <summary>The first row of a group draws its content half a band lower: centred below the band.</summary>
+        private void OnCellPainting(object sender, DataGridViewCellPaintingEventArgs e)
+        {
+            if (!StartsGroup(e.RowIndex)) return;
+            e.Paint(e.ClipBounds, e.PaintParts & ~DataGridViewPaintParts.ContentForeground);
+            e.Graphics.TranslateTransform(0, GroupBand / 2);
+            e.Paint(e.ClipBounds, DataGridViewPaintParts.ContentForeground);
+            e.Graphics.TranslateTransform(0, -GroupBand / 2);
+            e.Handled = true;
         }
 
         private void OnRowPostPaint(object sender, DataGridViewRowPostPaintEventArgs e)
