@@ -620,13 +620,7 @@ namespace DevExpress.XtraGrid.Views.Grid
         {
             var t = Table;
             if (e.RowIndex < 0 || t == null) return;
-            if (CheckColumn != null && e.ColumnIndex == CheckColumn.Index)
-            {
-                e.Value = t.Rows[e.RowIndex].Selected;
-                e.FormattingApplied = true;
-                return;
-            }
-            if (CustomDrawCell == null) return;
+            if (CustomDrawCell == null || (CheckColumn != null && e.ColumnIndex == CheckColumn.Index)) return;
             var a = new AppearanceObject { ForeColor = e.CellStyle.ForeColor, BackColor = e.CellStyle.BackColor };
             CustomDrawCell(this, new RowCellCustomDrawEventArgs(e.RowIndex, t.Columns[e.ColumnIndex].Tag as GridColumn, e.Value, a));
             e.CellStyle.ForeColor = a.ForeColor;
