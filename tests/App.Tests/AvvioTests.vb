@@ -11,6 +11,18 @@ Public Class AvvioTests
         Assert.Equal(0L, CLng(Valore("SELECT COUNT(*) FROM DOCUMENTICONSPESA")))
     End Sub
 
+    ''' <summary>A failed step is reported, gives False and leaves the version unstored, so it runs again.</summary>
+    <Fact>
+    Public Sub ConversioniConUnPassoFallitoNonSegnaLaVersione()
+        Avvia(converti:=False)
+        Base.Execute("DROP TABLE REGIONI")
+        Using d As New Dialoghi()
+            Assert.False(Conversioni())
+            Assert.Equal({"frmGestioneErrore"}, d.Messaggi)
+        End Using
+        Assert.Null(Valore("SELECT Major FROM Release"))
+    End Sub
+
 
     <Fact>
     Public Sub ConversioniSuUnDatabaseGiaConvertitoNonRipeteNulla()
@@ -21,6 +33,16 @@ Public Class AvvioTests
         Assert.True(Conversioni())
         Assert.Equal(regioni, Valore("SELECT COUNT(*) FROM REGIONI"))
         Assert.Equal(1L, CLng(Valore("SELECT COUNT(*) FROM Release")))
+        Assert.Equal(1L, CLng(Valore("SELECT COUNT(*) FROM PROPRIETARIO")))
+        ' Forced, the import adds only the companies missing here, also in the 2023 version's.
+        SaveSetting("TesseraSanitariaMAMensile2024", "Costanti", "ForzaturaAnnoPrecedente", "1")
+        SaveSetting("TesseraSanitariaMAMensile2022", "Costanti", "Connessione", GetSetting("TesseraSanitariaMAMensile2023", "Costanti", "Connessione"))
+        SaveSetting("TesseraSanitariaMAMensile2023", "Costanti", "ForzaturaAnnoPrecedente", "1")
+        Using d As New Dialoghi()
+            Assert.True(Conversioni())
+            Assert.True(TesseraSanitariaMensile2023.basConversioni.Conversioni())
+            Assert.Empty(d.Messaggi)
+        End Using
         Assert.Equal(1L, CLng(Valore("SELECT COUNT(*) FROM PROPRIETARIO")))
     End Sub
 
@@ -55,6 +77,25 @@ Public Class AvvioTests
     Public Sub LAvvioFinisceAlControlloDellaLicenza()
         Dim casa = IO.Path.Combine(IO.Path.GetTempPath(), "home" & Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(casa)
+        AvviaComeUnUtente(casa)
+        Assert.True(IO.File.Exists(casa & "/.mono/registry/CurrentUser/software/vb and vba program settings/tesserasanitariamamensile2024/costanti/values.xml"))
+    End Sub
+
+    ''' <summary>A saved folder that is gone: the start makes the default folders again, Ricevute inside Allegati.</summary>
+    <Fact>
+    Public Sub LAvvioRifaLeCartelleSeQuellaSalvataManca()
+        Dim casa = IO.Path.Combine(IO.Path.GetTempPath(), "home" & Guid.NewGuid().ToString("N"))
+        Dim costanti = casa & "/.mono/registry/CurrentUser/software/vb and vba program settings/tesserasanitariamamensile2024/costanti"
+        IO.Directory.CreateDirectory(costanti)
+        IO.File.WriteAllText(costanti & "/values.xml", "<values><value name=""CartellaLocale"" type=""string"">" & casa & "/manca</value></values>")
+        Dim ricevute = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "/ZallaFen/TesseraSanitariaMensile2024/Allegati/Ricevute"
+        If IO.Directory.Exists(ricevute) AndAlso Not IO.Directory.EnumerateFileSystemEntries(ricevute).Any() Then IO.Directory.Delete(ricevute)
+        AvviaComeUnUtente(casa)
+        Assert.True(IO.Directory.Exists(ricevute))
+    End Sub
+
+    ''' <summary>Runs the program with the given home folder, answers the licence message and waits for its end.</summary>
+    Private Shared Sub AvviaComeUnUtente(ByVal casa As String)
         Dim avvio As New ProcessStartInfo("mono", """" & GetType(frmStart).Assembly.Location & """") With {.UseShellExecute = False}
         avvio.EnvironmentVariables("HOME") = casa
         Dim programma = Process.Start(avvio)
@@ -68,7 +109,6 @@ Public Class AvvioTests
         Xdotool("key --window " & finestra.Split(CChar(vbLf))(0) & " Return")
         Assert.True(programma.WaitForExit(30000))
         Assert.Equal(0, programma.ExitCode)
-        Assert.True(IO.File.Exists(casa & "/.mono/registry/CurrentUser/software/vb and vba program settings/tesserasanitariamamensile2024/costanti/values.xml"))
     End Sub
 
     Private Shared Function Xdotool(ByVal argomenti As String) As String

@@ -62,6 +62,12 @@ Public Class AziendeTests
             Assert.Equal({"Farmacia Bianchi", "Studio Verdi"}, l.rptcLista.GetRows().Select(Function(r) CStr(r.Cells(1).Value)))
             Assert.True(l.cmdModifica.Enabled AndAlso l.cmdEliminaAzienda.Enabled AndAlso l.cmdGestioneFattureElettroniche.Enabled)
         End Using
+        ' A list that cannot be read is reported and the form stays usable.
+        Base.Execute("DROP TABLE PROPRIETARIO")
+        Using d As New Dialoghi(), l = Lista()
+            Assert.Equal({"frmGestioneErrore"}, d.Messaggi)
+            Assert.True(l.Enabled)
+        End Using
     End Sub
 
     <Fact>
@@ -113,6 +119,21 @@ Public Class AziendeTests
         End Using
         Assert.Equal("Studio Verdi", caricata)
         Assert.Equal("01234567897", Valore("SELECT pIva FROM idDocumentoFiscale WHERE CODICEAZ=" & cod))
+    End Sub
+
+    ''' <summary>The saved option (here ente) wins over the default option of the saved type.</summary>
+    <Fact>
+    Public Sub LaSchedaRiapreLEnteComeEnte()
+        Avvia()
+        Base.Execute("INSERT INTO PROPRIETARIO (DENOMINAZIONE, cfProprietario, cfProprietarioTitolare, pIva, codiceRegione, codiceAsl, codiceSSA, USERNAME, PASSWORD, PIN, TIPOLOGIA, ENTE) VALUES ('ASL', '" & CF & "', '" & CF & "', '" & PIVA & "', '030', '210', '000111', '', '', '', 'Farmacia/Struttura', -1)")
+        CodAnaAzienda = CInt(Valore("SELECT MAX(CODICEAZ) FROM PROPRIETARIO"))
+        Using p As New frmProprietario, d As New Dialoghi()
+            p.Show()
+            Assert.True(p.optTipoR.Checked)
+            p.cmdCambioAzienda.PerformClick()
+            Assert.Empty(d.Messaggi)
+        End Using
+        Assert.Equal("-1 030", Valore("SELECT ENTE || ' ' || codiceRegione FROM PROPRIETARIO"))
     End Sub
 
     <Theory>

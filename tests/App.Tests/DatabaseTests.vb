@@ -44,6 +44,13 @@ Public Class DatabaseTests
         End Using
         Assert.Equal(0, Base.State)
         Assert.False(IO.File.Exists(cartella & "/Manca.mdb"))
+        ' For SQL Server (none here: the open is reported) deletes are written without "*".
+        StringaDelete = ""
+        SaveSetting("TesseraSanitariaMAMensile2024", "Costanti", "TipoServer", "Microsoft SQL Server")
+        Using d As New Dialoghi("Yes_Button")
+            RiapriDTB()
+        End Using
+        Assert.Equal("DELETE FROM ", StringaDelete)
     End Sub
 
     ''' <summary>AddNew/Update: autonumber after Update; an edit (names in any case) changes its row only.</summary>

@@ -98,14 +98,16 @@ Public Class ImportCSVTests
         Assert.StartsWith("IL CF DEL CITTADINO RISULTA FORMALMENTE ERRATO Nr. documento:F3", registro(0))
         Assert.Contains("NUMERO E DATA FATTURA DA RIMBORSARE UGUALI A NUMERO E DATA DOCUMENTO Nr. documento:F4", registro(2))
 
-        ' Again without the header row and with "Sovrascrivi spese esistenti": F1's expenses are replaced. The
-        ' first log goes: a log named for the same second and minute would read as this import's anomalies.
+        ' Again without the header row and with "Sovrascrivi spese esistenti": F1's expenses are replaced; F5,
+        ' paid in advance (TRUE), keeps its flag. The first log goes: a log named for the same second would
+        ' read as this import's anomalies.
         For Each registroImport In IO.Directory.GetFiles(pathAllegati, "*.txt")
             IO.File.Delete(registroImport)
         Next
-        Assert.Equal({"Import terminato"}, Importa({Riga("2024-03-01", "F1", spesa:="IC", importo:="40")}, False, True))
+        Assert.Equal({"Import terminato"}, Importa({Riga("2024-03-01", "F1", spesa:="IC", importo:="40"), "2024-03-10;1;F5;2024-03-08;TRUE;I;" & CF & ";SR;;50;;;"}, False, True))
         Assert.Equal("IC 40.0", Valore("SELECT GROUP_CONCAT(tipoSpesa || ' ' || importo, ';') FROM Spesa WHERE Ntestataspesa=" & f1))
-        Assert.Equal("F0 F1 F2 F3 F4", Valore("SELECT GROUP_CONCAT(NumDocumento, ' ') FROM DOCUMENTISENZASPESA"))
+        Assert.Equal("F0 F1 F2 F3 F4 F5", Valore("SELECT GROUP_CONCAT(NumDocumento, ' ') FROM DOCUMENTISENZASPESA"))
+        Assert.Equal("1", Valore("SELECT flagPagamentoAnticipato FROM DOCUMENTISENZASPESA WHERE NumDocumento='F5'"))
     End Sub
 
     ''' <summary>A good row, then the bad one (line 3 of the file): the checking pass stops there and writes nothing.</summary>

@@ -147,6 +147,14 @@ Public Class ImportazioniTests
         Assert.Equal("SR", Leggi(altro, "SELECT TIPOSPESA FROM ARTICOLI WHERE CODICEART='ECO'"))
         Assert.Equal("SR", Leggi(altro, "SELECT TIPOSPESA FROM ARTICOLI WHERE CODICEART='CERT'"))
         Assert.Equal("", Leggi(altro, "SELECT TIPOSPESA FROM ARTICOLI WHERE CODICEART='VIS'"))
+
+        ' Articles that cannot be read are reported and the mapping stays usable.
+        altro.Execute("DROP TABLE ARTICOLI")
+        Using r As New frmRaccordoParcellazione, d As New Dialoghi()
+            r.SetCodAnaAziendaMAG(1, GetSetting("Parcellazione", "Costanti", "Connessione"), "", "Raccordo")
+            Assert.Equal({"frmGestioneErrore"}, d.Messaggi)
+            Assert.True(r.Enabled)
+        End Using
     End Sub
 
     <Fact>

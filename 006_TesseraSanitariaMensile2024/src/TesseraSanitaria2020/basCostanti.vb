@@ -229,7 +229,7 @@ Module basCostanti
 
     ''' <summary>
     ''' Extracts the whole archive into TEMP and expects a CSV with the archive's base name, e.g.
-    ''' R1.zip gives R1.csv. Returns that path, or "" on any failure.
+    ''' R1.zip or R1.ZIP gives R1.csv. Returns that path, or "" on any failure.
     ''' </summary>
     Public Function ApriFileCSV(ByVal NomeFileZip As String, ByVal Apri As Boolean) As String
         Dim Tmp As String = ""
@@ -237,7 +237,7 @@ Module basCostanti
 
             Dim zip As New Chilkat.Zip
 
-            Dim nuovoNomeFile As String = Replace(System.IO.Path.GetFileName(NomeFileZip), ".zip", ".csv")
+            Dim nuovoNomeFile As String = Replace(System.IO.Path.GetFileName(NomeFileZip), ".zip", ".csv", , , CompareMethod.Text)
             Dim Cartella As String = System.Environment.GetEnvironmentVariable("TEMP")
 
             zip.EnableEvents = True
@@ -288,10 +288,9 @@ Module basCostanti
                 ExporterElenco.GridEX = Lista
                 ExporterElenco.ExportMode = Janus.Windows.GridEX.ExportMode.AllRows
                 ExporterElenco.IncludeChildTables = True
-                Dim objStream As New System.IO.FileStream(SaveFileDialog1.FileName, System.IO.FileMode.Create)
-                ExporterElenco.Export(objStream)
-                objStream.Close()
-                objStream.Dispose()
+                Using objStream As New System.IO.FileStream(SaveFileDialog1.FileName, System.IO.FileMode.Create)
+                    ExporterElenco.Export(objStream)
+                End Using
                 MsgBox("Esportazione terminata", MsgBoxStyle.Information, "Controllo:")
             End If
 

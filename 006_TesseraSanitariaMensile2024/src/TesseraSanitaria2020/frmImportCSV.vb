@@ -39,6 +39,8 @@ Public Class frmImportCSV
                         Catch ex As Exception
                             GestioneErroreNet(0, ex.Message, "cmdGeneraFileEsempio_Click", False)
                         End Try
+                    Else
+                        Exit Sub
                     End If
                 End If
 
@@ -98,10 +100,10 @@ Public Class frmImportCSV
             If Len(DataProtocollo) > 0 Then
                 PROT = Now.ToString
             End If
-            ' The name joins second, minute, year, month and day with no separators, so second 5
-            ' and minute 7 give a name starting "57". The end of the import treats the existence
-            ' of this file as the sign that anomalies were logged.
-            PathLog = CartellaLocale & "\" & Now.Second & Now.Minute & Now.Year & Now.Month & Now.Day & ".txt"
+            ' The name joins second, minute, hour, year, month and day, each zero-padded, so
+            ' second 5 and minute 7 give a name starting "0507". The end of the import treats the
+            ' existence of this file as the sign that anomalies were logged.
+            PathLog = CartellaLocale & "\" & Format(Now, "ssmmHHyyyyMMdd") & ".txt"
             ' The form stays disabled until the lines after the outer Try. Every Exit Try and
             ' every caught exception lands there, which re-enables the form and hides the progress
             ' bar.
@@ -373,11 +375,11 @@ Public Class frmImportCSV
 
                     rs!CODICEAZ = CodAnaAzienda
                     rs!dataPagamento = CDate(FormatDateTime(myCsv.GetCell(righa, 3), DateFormat.ShortDate))
-                    ' Only 1, SI or YES store "1". Every other accepted value, including TRUE,
-                    ' stores an empty flag.
+                    ' 1, SI, YES or TRUE store "1". Every other accepted value stores an empty
+                    ' flag.
                     rs!flagPagamentoAnticipato = ""
                     Select Case UCase(myCsv.GetCell(righa, 4))
-                        Case "1", "SI", "YES"
+                        Case "1", "SI", "YES", "TRUE"
                             rs!flagPagamentoAnticipato = "1"
 
                     End Select

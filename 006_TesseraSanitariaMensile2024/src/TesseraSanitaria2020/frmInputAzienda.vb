@@ -105,6 +105,8 @@ Public Class frmInputAzienda
 
         Catch ex As Exception
             GestioneErroreNet(0, Err.Number, Err.Description, False)
+            Cursor.Current = Cursors.Default
+            Me.Enabled = True
         End Try
 
     End Sub
@@ -286,7 +288,7 @@ Public Class frmInputAzienda
             Dim frmx As New frmImportIniziale
             frmx.ShowDialog(Me)
         Catch ex As Exception
-
+            GestioneErroreNet(0, ex.Message, "cmbImporta_Click", False)
         End Try
 
     End Sub

@@ -23,6 +23,7 @@ Public Class frmRegioni
             objDataAdapter.SelectCommand = objCommand
             objCMD = New OleDb.OleDbCommandBuilder(objDataAdapter)
             objDataAdapter.Fill(objDataSet, "REGIONI")
+            contin.Close()
 
             rptcListaRic.DataSource = objDataSet
             rptcListaRic.DataMember = "REGIONI"

@@ -117,11 +117,11 @@ Public NotInheritable Class frmStart
 
         Base.CursorLocation = ADODB.CursorLocationEnum.adUseServer
 
-        ' An open failure is ignored here, and the conversions still run.
+        ' An open failure is reported here, and the conversions still run.
         Try
             Base.Open()
         Catch ex As Exception
-
+            GestioneErroreNet(0, ex.Message, "Base.Open", False)
         End Try
 
 

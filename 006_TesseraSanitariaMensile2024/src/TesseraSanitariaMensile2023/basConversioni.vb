@@ -53,26 +53,29 @@ Module basConversioni
             Conversioni10000()
             CreaViste()
 
-            ' The version is stored only after conversion, so the next start skips it. Release
-            ' keeps one row: it is overwritten, or added when the table is empty.
-            Db.Open("SELECT * FROM Release", Base, 3, 3)
-            If Db.EOF Then
-                Db.AddNew()
+            ' The version is stored only after a conversion with no failed step, so the next
+            ' start skips it. Release keeps one row: it is overwritten, or added when the table
+            ' is empty.
+            If Conversioni Then
+                Db.Open("SELECT * FROM Release", Base, 3, 3)
+                If Db.EOF Then
+                    Db.AddNew()
+                End If
+                Db.Fields("Major").Value = Format(My.Application.Info.Version.Major, "000")
+                Db.Fields("Minor").Value = Format(My.Application.Info.Version.Minor, "000")
+                Db.Fields("Revision").Value = Format(My.Application.Info.Version.Revision, "000")
+                Db.Update()
+                Db.Close()
             End If
-            Db.Fields("Major").Value = Format(My.Application.Info.Version.Major, "000")
-            Db.Fields("Minor").Value = Format(My.Application.Info.Version.Minor, "000")
-            Db.Fields("Revision").Value = Format(My.Application.Info.Version.Revision, "000")
-            Db.Update()
-            Db.Close()
         End If
 
         ' Runs on every call, whatever the database version.
         VerificaAnnoPrecedente()
 
         Exit Function
-' Resume Next continues with the statement after the one that failed, so later conversion steps,
-' the Release update and the import still run. The False result is the only sign to the caller
-' that a step failed.
+' Resume Next continues with the statement after the one that failed, so later conversion steps
+' and the import still run; the Release update is skipped. The False result tells the caller that
+' a step failed.
 Errore:
         Conversioni = False
         Call GestioneErroreNet(Err.Number, Err.Description, "Conversioni", False)
@@ -80,12 +83,12 @@ Errore:
     End Function
 
     Private Sub VerificaAnnoPrecedente()
+        Dim cnS As New ADODB.Connection
         Try
             Dim rsP As New ADODB.Recordset
             Dim rsS As New ADODB.Recordset
             Dim strConnessione As String
             Dim Val As String
-            Dim cnS As New ADODB.Connection
             Dim PathDati As String
             Dim sRip As String = ""
 
@@ -124,82 +127,85 @@ Errore:
                     While Not rsS.EOF
                         rsP = New ADODB.Recordset
                         ' Single quotes are doubled so the tax code stays inside the SQL literal.
-                        ' Lock type 3 makes the recordset updatable for AddNew.
+                        ' Lock type 3 makes the recordset updatable for AddNew. An owner already
+                        ' in the current database is not added again.
                         rsP.Open("SELECT TOP 1 * FROM PROPRIETARIO WHERE cfProprietario='" & Replace(rsS.Fields("cfProprietario").Value & "", "'", "''") & "'", Base, 1, 3)
-                        rsP.AddNew()
+                        If rsP.EOF Then
+                            rsP.AddNew()
 
-                        ' codiceSSA starts empty rather than null and keeps that value when the
-                        ' source field is null.
-                        rsP.Fields("codiceSSA").Value = ""
+                            ' codiceSSA starts empty rather than null and keeps that value when the
+                            ' source field is null.
+                            rsP.Fields("codiceSSA").Value = ""
 
-                        If Not IsDBNull(rsS.Fields("codiceRegione").Value) Then
-                            rsP.Fields("codiceRegione").Value = rsS.Fields("codiceRegione").Value
+                            If Not IsDBNull(rsS.Fields("codiceRegione").Value) Then
+                                rsP.Fields("codiceRegione").Value = rsS.Fields("codiceRegione").Value
+                            End If
+
+                            If Not IsDBNull(rsS.Fields("codiceAsl").Value) Then
+                                rsP.Fields("codiceAsl").Value = rsS.Fields("codiceAsl").Value
+                            End If
+
+                            If Not IsDBNull(rsS.Fields("codiceSSA").Value) Then
+                                rsP.Fields("codiceSSA").Value = rsS.Fields("codiceSSA").Value
+                            End If
+
+                            If Not IsDBNull(rsS.Fields("cfProprietarioTitolareCRY").Value) Then
+                                rsP.Fields("cfProprietarioTitolareCRY").Value = rsS.Fields("cfProprietarioTitolareCRY").Value
+                            End If
+
+                            If Not IsDBNull(rsS.Fields("cfProprietarioCRY").Value) Then
+                                rsP.Fields("cfProprietarioCRY").Value = rsS.Fields("cfProprietarioCRY").Value
+                            End If
+
+                            If Not IsDBNull(rsS.Fields("DENOMINAZIONE").Value) Then
+                                rsP.Fields("DENOMINAZIONE").Value = rsS.Fields("DENOMINAZIONE").Value
+                            End If
+
+                            If Not IsDBNull(rsS.Fields("ELIMINATA").Value) Then
+                                rsP.Fields("ELIMINATA").Value = rsS.Fields("ELIMINATA").Value
+                            End If
+
+                            If Not IsDBNull(rsS.Fields("pIva").Value) Then
+                                rsP.Fields("pIva").Value = rsS.Fields("pIva").Value
+                            End If
+
+                            If Not IsDBNull(rsS.Fields("cfProprietarioTitolare").Value) Then
+                                rsP.Fields("cfProprietarioTitolare").Value = rsS.Fields("cfProprietarioTitolare").Value
+                            End If
+
+                            If Not IsDBNull(rsS.Fields("cfProprietario").Value) Then
+                                rsP.Fields("cfProprietario").Value = rsS.Fields("cfProprietario").Value
+                            End If
+
+                            If Not IsDBNull(rsS.Fields("USERNAME").Value) Then
+                                rsP.Fields("USERNAME").Value = rsS.Fields("USERNAME").Value
+                            End If
+
+                            If Not IsDBNull(rsS.Fields("PASSWORD").Value) Then
+                                rsP.Fields("PASSWORD").Value = rsS.Fields("PASSWORD").Value
+                            End If
+
+                            If Not IsDBNull(rsS.Fields("PIN").Value) Then
+                                rsP.Fields("PIN").Value = rsS.Fields("PIN").Value
+                            End If
+
+                            If Not IsDBNull(rsS.Fields("Opzionale1").Value) Then
+                                rsP.Fields("Opzionale1").Value = rsS.Fields("Opzionale1").Value
+                            End If
+
+                            If Not IsDBNull(rsS.Fields("ENTE").Value) Then
+                                rsP.Fields("ENTE").Value = rsS.Fields("ENTE").Value
+                            End If
+
+                            ' TIPOLOGIA
+                            rsP.Fields("TIPOLOGIA").Value = "Medico"
+                            If Not IsDBNull(rsS.Fields("TIPOLOGIA").Value) Then
+                                rsP.Fields("TIPOLOGIA").Value = rsS.Fields("TIPOLOGIA").Value
+                            End If
+                            ' TIPOLOGIA
+
+                            rsP.Update()
                         End If
-
-                        If Not IsDBNull(rsS.Fields("codiceAsl").Value) Then
-                            rsP.Fields("codiceAsl").Value = rsS.Fields("codiceAsl").Value
-                        End If
-
-                        If Not IsDBNull(rsS.Fields("codiceSSA").Value) Then
-                            rsP.Fields("codiceSSA").Value = rsS.Fields("codiceSSA").Value
-                        End If
-
-                        If Not IsDBNull(rsS.Fields("cfProprietarioTitolareCRY").Value) Then
-                            rsP.Fields("cfProprietarioTitolareCRY").Value = rsS.Fields("cfProprietarioTitolareCRY").Value
-                        End If
-
-                        If Not IsDBNull(rsS.Fields("cfProprietarioCRY").Value) Then
-                            rsP.Fields("cfProprietarioCRY").Value = rsS.Fields("cfProprietarioCRY").Value
-                        End If
-
-                        If Not IsDBNull(rsS.Fields("DENOMINAZIONE").Value) Then
-                            rsP.Fields("DENOMINAZIONE").Value = rsS.Fields("DENOMINAZIONE").Value
-                        End If
-
-                        If Not IsDBNull(rsS.Fields("ELIMINATA").Value) Then
-                            rsP.Fields("ELIMINATA").Value = rsS.Fields("ELIMINATA").Value
-                        End If
-
-                        If Not IsDBNull(rsS.Fields("pIva").Value) Then
-                            rsP.Fields("pIva").Value = rsS.Fields("pIva").Value
-                        End If
-
-                        If Not IsDBNull(rsS.Fields("cfProprietarioTitolare").Value) Then
-                            rsP.Fields("cfProprietarioTitolare").Value = rsS.Fields("cfProprietarioTitolare").Value
-                        End If
-
-                        If Not IsDBNull(rsS.Fields("cfProprietario").Value) Then
-                            rsP.Fields("cfProprietario").Value = rsS.Fields("cfProprietario").Value
-                        End If
-
-                        If Not IsDBNull(rsS.Fields("USERNAME").Value) Then
-                            rsP.Fields("USERNAME").Value = rsS.Fields("USERNAME").Value
-                        End If
-
-                        If Not IsDBNull(rsS.Fields("PASSWORD").Value) Then
-                            rsP.Fields("PASSWORD").Value = rsS.Fields("PASSWORD").Value
-                        End If
-
-                        If Not IsDBNull(rsS.Fields("PIN").Value) Then
-                            rsP.Fields("PIN").Value = rsS.Fields("PIN").Value
-                        End If
-
-                        If Not IsDBNull(rsS.Fields("Opzionale1").Value) Then
-                            rsP.Fields("Opzionale1").Value = rsS.Fields("Opzionale1").Value
-                        End If
-
-                        If Not IsDBNull(rsS.Fields("ENTE").Value) Then
-                            rsP.Fields("ENTE").Value = rsS.Fields("ENTE").Value
-                        End If
-
-                        ' TIPOLOGIA
-                        rsP.Fields("TIPOLOGIA").Value = "Medico"
-                        If Not IsDBNull(rsS.Fields("TIPOLOGIA").Value) Then
-                            rsP.Fields("TIPOLOGIA").Value = rsS.Fields("TIPOLOGIA").Value
-                        End If
-                        ' TIPOLOGIA
-
-                        rsP.Update()
 
                         rsP.Close()
                         rsP = Nothing
@@ -223,6 +229,8 @@ Errore:
 
         Catch ex As Exception
             Call GestioneErroreNet(Err.Number, Err.Description, "VerificaAnnoPrecedente", False)
+            ' Closing the previous year's connection closes its recordsets too.
+            If cnS IsNot Nothing AndAlso cnS.State = 1 Then cnS.Close()
         End Try
     End Sub
     ''' <summary>
@@ -299,6 +307,7 @@ Errore:
         VerificaEsistenzaTabella = True
         Try
             Db.Open("SELECT TOP 1 * FROM " & NOME & "", Base, 1, 1)
+            Db.Close()
         Catch ex As Exception
             VerificaEsistenzaTabella = False
         End Try

@@ -112,7 +112,8 @@ Module basCostanti
                        "Initial Catalog=" & NomeDBSQL & ";" & _
                        "User Id=WELDANEX;" & _
                        "Password=DB_PASSWORD;"
-                StringaDelete = StringaDelete & ""
+                ' SQL Server takes no "*" between DELETE and FROM.
+                StringaDelete = "DELETE FROM "
                 StringaBool = "1"
 
         End Select

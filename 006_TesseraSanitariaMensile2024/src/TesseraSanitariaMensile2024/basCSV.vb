@@ -38,42 +38,42 @@ Module basCSV
                 Exit Sub
             End Try
         End If
-        Dim sw As StreamWriter
         ' AppendText creates the file if it is missing, so the same call serves both the new-file
         ' and the append case.
-        sw = File.AppendText(Nfile)
-        If Intestazione Then
-            Lista = ""
-            For Ris = 0 To RS.Fields.Count - 1
-                If Len(Lista) = 0 Then
-                    ' Header cells are numbered from 1 and upper-cased. For example, fields piva
-                    ' and data give "1) PIVA;2) DATA;".
-                    Lista = CStr(Ris + 1) & ") " & UCase(RS.Fields(Ris).Name) & ";"
-                Else
-                    Lista = Lista & CStr(Ris + 1) & ") " & UCase(RS.Fields(Ris).Name) & ";"
-                End If
-            Next
-            ' Double quotes are stripped rather than escaped, and no field is quoted. Every cell,
-            ' including the last, ends with ";".
-            Lista = Replace(Lista, Chr(34), "")
-            sw.WriteLine(Lista)
-            sw.Flush()
-        End If
-        Do While Not RS.EOF
-            Lista = ""
-            For Ris = 0 To RS.Fields.Count - 1
-                If Len(Lista) = 0 Then
-                    Lista = RS.Fields(Ris).Value & ";"
-                Else
-                    Lista = Lista & RS.Fields(Ris).Value & ";"
-                End If
-            Next
-            Lista = Replace(Lista, Chr(34), "")
-            sw.WriteLine(Lista)
-            sw.Flush()
-            RS.MoveNext()
-        Loop
-        sw.Close()
+        Using sw As StreamWriter = File.AppendText(Nfile)
+            If Intestazione Then
+                Lista = ""
+                For Ris = 0 To RS.Fields.Count - 1
+                    If Len(Lista) = 0 Then
+                        ' Header cells are numbered from 1 and upper-cased. For example, fields piva
+                        ' and data give "1) PIVA;2) DATA;".
+                        Lista = CStr(Ris + 1) & ") " & UCase(RS.Fields(Ris).Name) & ";"
+                    Else
+                        Lista = Lista & CStr(Ris + 1) & ") " & UCase(RS.Fields(Ris).Name) & ";"
+                    End If
+                Next
+                ' Double quotes are stripped rather than escaped, and no field is quoted. Every cell,
+                ' including the last, ends with ";".
+                Lista = Replace(Lista, Chr(34), "")
+                sw.WriteLine(Lista)
+                sw.Flush()
+            End If
+            Do While Not RS.EOF
+                Lista = ""
+                For Ris = 0 To RS.Fields.Count - 1
+                    If Len(Lista) = 0 Then
+                        Lista = RS.Fields(Ris).Value & ";"
+                    Else
+                        Lista = Lista & RS.Fields(Ris).Value & ";"
+                    End If
+                Next
+                Lista = Replace(Lista, Chr(34), "")
+                sw.WriteLine(Lista)
+                sw.Flush()
+                RS.MoveNext()
+            Loop
+            sw.Close()
+        End Using
     End Sub
 
     ''' <summary>

@@ -25,7 +25,8 @@ Module basConversioni
 
     ''' <summary>
     ''' The conversion and view rebuild run only when the stored version is lower than the
-    ''' program's, and the stored version is updated only after both steps.
+    ''' program's, and the stored version is updated only after both steps succeed. Any failed
+    ''' step gives False.
     ''' </summary>
     Public Function Conversioni() As Boolean
 
@@ -33,6 +34,8 @@ Module basConversioni
         '@ Effettua le conversioni necessarie
 
         On Error GoTo Errore
+
+        Conversioni = True
 
         Dim rs As New ADODB.Recordset
 
@@ -81,37 +84,39 @@ Module basConversioni
             'VERIFICHE SU NUOVE VERSIONI CHE CONVERTONO IL DATABASE *** END ***
 
             'NUMERO VERSIONE
-            rs.Open("SELECT * FROM Release", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
-            ' Release holds a single row: it is created when missing, otherwise the first row is
-            ' overwritten.
-            If rs.EOF Then
-                rs.AddNew()
+            ' Stored only when no step failed, so a failed conversion runs again on the next start.
+            If Conversioni Then
+                rs.Open("SELECT * FROM Release", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+                ' Release holds a single row: it is created when missing, otherwise the first row is
+                ' overwritten.
+                If rs.EOF Then
+                    rs.AddNew()
+                End If
+                ' Stored as zero-padded text, the same form read back above.
+                rs.Fields("Major").Value = Format(My.Application.Info.Version.Major, "000")
+                rs.Fields("Minor").Value = Format(My.Application.Info.Version.Minor, "000")
+                rs.Fields("Revision").Value = Format(My.Application.Info.Version.Revision, "000")
+                rs.Update()
+                rs.Close()
             End If
-            ' Stored as zero-padded text, the same form read back above.
-            rs.Fields("Major").Value = Format(My.Application.Info.Version.Major, "000")
-            rs.Fields("Minor").Value = Format(My.Application.Info.Version.Minor, "000")
-            rs.Fields("Revision").Value = Format(My.Application.Info.Version.Revision, "000")
-            rs.Update()
-            rs.Close()
 
         End If
 
         'CONTROLLO SU NUOVO PROGRAMMA PER INSERIRE EVENTUALI PROPRIETARI DELL ANNO PRECEDENTE MANCANTI
         VerificaAnnoPrecedente()
 
-        Conversioni = True
-
         Exit Function
 Errore:
         Conversioni = False
         GestioneErroreNet(Err.Number, Err.Description, "Conversioni", False)
         ' Resume Next continues with the statement after the one that failed, so the remaining
-        ' steps still run once the error has been reported.
+        ' steps still run once the error has been reported; the result stays False.
         Resume Next
     End Function
 
     Private Sub VerificaAnnoPrecedente()
         'Questa routine va inserita solo con il primo agg del programma più recente dell'anno prec
+        Dim MyCn As New ADODB.Connection
         Try
 
 
@@ -121,7 +126,6 @@ Errore:
             Dim PathExBase As String
 
             Dim strConnessione As String = ""
-            Dim MyCn As New ADODB.Connection
             Dim PathExeB As String
 
             Dim Forzatura As String = GetSetting("TesseraSanitariaMAMensile2024", "Costanti", "ForzaturaAnnoPrecedente", "")
@@ -164,37 +168,40 @@ Errore:
 
                         rsC = New ADODB.Recordset
                         ' Single quotes in the tax code are doubled so the value stays a valid SQL
-                        ' string literal.
+                        ' string literal. An owner already in the current database is not added
+                        ' again.
                         rsC.Open("SELECT TOP 1 * FROM PROPRIETARIO WHERE cfProprietario='" & Replace(rsOh.Fields("cfProprietario").Value & "", "'", "''") & "'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
-                        rsC.AddNew()
-                        ' Set before copying so the field holds an empty string rather than null
-                        ' when the source has no value.
-                        rsC.Fields("codiceSSA").Value = ""
-                        If Not IsDBNull(rsOh.Fields("codiceRegione").Value) Then rsC.Fields("codiceRegione").Value = rsOh.Fields("codiceRegione").Value
-                        If Not IsDBNull(rsOh.Fields("codiceAsl").Value) Then rsC.Fields("codiceAsl").Value = rsOh.Fields("codiceAsl").Value
+                        If rsC.EOF Then
+                            rsC.AddNew()
+                            ' Set before copying so the field holds an empty string rather than null
+                            ' when the source has no value.
+                            rsC.Fields("codiceSSA").Value = ""
+                            If Not IsDBNull(rsOh.Fields("codiceRegione").Value) Then rsC.Fields("codiceRegione").Value = rsOh.Fields("codiceRegione").Value
+                            If Not IsDBNull(rsOh.Fields("codiceAsl").Value) Then rsC.Fields("codiceAsl").Value = rsOh.Fields("codiceAsl").Value
 
-                        If Not IsDBNull(rsOh.Fields("codiceSSA").Value) Then rsC.Fields("codiceSSA").Value = rsOh.Fields("codiceSSA").Value
+                            If Not IsDBNull(rsOh.Fields("codiceSSA").Value) Then rsC.Fields("codiceSSA").Value = rsOh.Fields("codiceSSA").Value
 
-                        If Not IsDBNull(rsOh.Fields("cfProprietarioTitolareCRY").Value) Then rsC.Fields("cfProprietarioTitolareCRY").Value = rsOh.Fields("cfProprietarioTitolareCRY").Value
-                        If Not IsDBNull(rsOh.Fields("cfProprietarioCRY").Value) Then rsC.Fields("cfProprietarioCRY").Value = rsOh.Fields("cfProprietarioCRY").Value
+                            If Not IsDBNull(rsOh.Fields("cfProprietarioTitolareCRY").Value) Then rsC.Fields("cfProprietarioTitolareCRY").Value = rsOh.Fields("cfProprietarioTitolareCRY").Value
+                            If Not IsDBNull(rsOh.Fields("cfProprietarioCRY").Value) Then rsC.Fields("cfProprietarioCRY").Value = rsOh.Fields("cfProprietarioCRY").Value
 
-                        If Not IsDBNull(rsOh.Fields("DENOMINAZIONE").Value) Then rsC.Fields("DENOMINAZIONE").Value = rsOh.Fields("DENOMINAZIONE").Value
+                            If Not IsDBNull(rsOh.Fields("DENOMINAZIONE").Value) Then rsC.Fields("DENOMINAZIONE").Value = rsOh.Fields("DENOMINAZIONE").Value
 
-                        If Not IsDBNull(rsOh.Fields("ELIMINATA").Value) Then rsC.Fields("ELIMINATA").Value = rsOh.Fields("ELIMINATA").Value
-                        If Not IsDBNull(rsOh.Fields("pIva").Value) Then rsC.Fields("pIva").Value = rsOh.Fields("pIva").Value
-                        If Not IsDBNull(rsOh.Fields("cfProprietarioTitolare").Value) Then rsC.Fields("cfProprietarioTitolare").Value = rsOh.Fields("cfProprietarioTitolare").Value
-                        If Not IsDBNull(rsOh.Fields("cfProprietario").Value) Then rsC.Fields("cfProprietario").Value = rsOh.Fields("cfProprietario").Value
-                        If Not IsDBNull(rsOh.Fields("USERNAME").Value) Then rsC.Fields("USERNAME").Value = rsOh.Fields("USERNAME").Value
-                        If Not IsDBNull(rsOh.Fields("PASSWORD").Value) Then rsC.Fields("PASSWORD").Value = rsOh.Fields("PASSWORD").Value
-                        If Not IsDBNull(rsOh.Fields("PIN").Value) Then rsC.Fields("PIN").Value = rsOh.Fields("PIN").Value
-                        If Not IsDBNull(rsOh.Fields("Opzionale1").Value) Then rsC.Fields("Opzionale1").Value = rsOh.Fields("Opzionale1").Value
-                        If Not IsDBNull(rsOh.Fields("ENTE").Value) Then rsC.Fields("ENTE").Value = rsOh.Fields("ENTE").Value
-                        ' Default category used when the source has none; the next line overwrites
-                        ' it otherwise.
-                        rsC.Fields("TIPOLOGIA").Value = "Medico"
-                        If Not IsDBNull(rsOh.Fields("TIPOLOGIA").Value) Then rsC.Fields("TIPOLOGIA").Value = rsOh.Fields("TIPOLOGIA").Value
+                            If Not IsDBNull(rsOh.Fields("ELIMINATA").Value) Then rsC.Fields("ELIMINATA").Value = rsOh.Fields("ELIMINATA").Value
+                            If Not IsDBNull(rsOh.Fields("pIva").Value) Then rsC.Fields("pIva").Value = rsOh.Fields("pIva").Value
+                            If Not IsDBNull(rsOh.Fields("cfProprietarioTitolare").Value) Then rsC.Fields("cfProprietarioTitolare").Value = rsOh.Fields("cfProprietarioTitolare").Value
+                            If Not IsDBNull(rsOh.Fields("cfProprietario").Value) Then rsC.Fields("cfProprietario").Value = rsOh.Fields("cfProprietario").Value
+                            If Not IsDBNull(rsOh.Fields("USERNAME").Value) Then rsC.Fields("USERNAME").Value = rsOh.Fields("USERNAME").Value
+                            If Not IsDBNull(rsOh.Fields("PASSWORD").Value) Then rsC.Fields("PASSWORD").Value = rsOh.Fields("PASSWORD").Value
+                            If Not IsDBNull(rsOh.Fields("PIN").Value) Then rsC.Fields("PIN").Value = rsOh.Fields("PIN").Value
+                            If Not IsDBNull(rsOh.Fields("Opzionale1").Value) Then rsC.Fields("Opzionale1").Value = rsOh.Fields("Opzionale1").Value
+                            If Not IsDBNull(rsOh.Fields("ENTE").Value) Then rsC.Fields("ENTE").Value = rsOh.Fields("ENTE").Value
+                            ' Default category used when the source has none; the next line overwrites
+                            ' it otherwise.
+                            rsC.Fields("TIPOLOGIA").Value = "Medico"
+                            If Not IsDBNull(rsOh.Fields("TIPOLOGIA").Value) Then rsC.Fields("TIPOLOGIA").Value = rsOh.Fields("TIPOLOGIA").Value
 
-                        rsC.Update()
+                            rsC.Update()
+                        End If
                         rsC.Close()
                         rsC = Nothing
 
@@ -214,8 +221,10 @@ Errore:
             ' so the flag stays set and the import is retried on the next start.
             SaveSetting("TesseraSanitariaMAMensile2024", "Costanti", "ForzaturaAnnoPrecedente", "")
         Catch ex As Exception
-            ' Errors are reported, not raised, so the caller carries on.
+            ' Errors are reported, not raised, so the caller carries on. Closing the previous
+            ' year's connection closes its recordsets too.
             GestioneErroreNet(Err.Number, Err.Description, "VerificaAnnoPrecedente", False)
+            If MyCn IsNot Nothing AndAlso MyCn.State = 1 Then MyCn.Close()
         End Try
     End Sub
 
@@ -303,6 +312,7 @@ Errore:
         VerificaEsistenzaTabella = True
         Try
             adotableDef.Open("SELECT TOP 1 * FROM " & NOME & "", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+            adotableDef.Close()
         Catch ex As Exception
             VerificaEsistenzaTabella = False
         End Try

@@ -41,13 +41,13 @@ Module basGestioneErrore
         Try
 
             Try
-                Dim sw As StreamWriter
-                sw = File.AppendText(Cartella & "\TesseraSanitariaMA2024LOG.txt")
-                sw.WriteLine(StringaDaSalvare & " " & Now.ToString)
-                'butto fuori quello che gli ho scritto
-                sw.Flush()
-                'e chiudo
-                sw.Close()
+                Using sw As StreamWriter = File.AppendText(Cartella & "\TesseraSanitariaMA2024LOG.txt")
+                    sw.WriteLine(StringaDaSalvare & " " & Now.ToString)
+                    'butto fuori quello che gli ho scritto
+                    sw.Flush()
+                    'e chiudo
+                    sw.Close()
+                End Using
             Catch ex As Exception
                 MsgBox("Impossibile scrivere nel file " & Cartella & "\TesseraSanitariaMA2024LOG.txt, " & ex.Message, MsgBoxStyle.Critical, "Controllo:")
             End Try
@@ -62,13 +62,13 @@ Module basGestioneErrore
     Public Sub GestioneImportParcellazione(ByVal StringaDaSalvare As String, ByVal Nfile As String, ByVal Apri As Boolean)
         Try
             Try
-                Dim sw As StreamWriter
-                sw = File.AppendText(Nfile)
-                sw.WriteLine(StringaDaSalvare)
-                'butto fuori quello che gli ho scritto
-                sw.Flush()
-                'e chiudo
-                sw.Close()
+                Using sw As StreamWriter = File.AppendText(Nfile)
+                    sw.WriteLine(StringaDaSalvare)
+                    'butto fuori quello che gli ho scritto
+                    sw.Flush()
+                    'e chiudo
+                    sw.Close()
+                End Using
                 If Apri Then
                     ApriLink(Nfile)
                 End If
@@ -83,13 +83,13 @@ Module basGestioneErrore
     Public Sub GestioneImportCSV(ByVal StringaDaSalvare As String, ByVal Nfile As String, ByVal Apri As Boolean)
         Try
             Try
-                Dim sw As StreamWriter
-                sw = File.AppendText(Nfile)
-                sw.WriteLine(StringaDaSalvare)
-                'butto fuori quello che gli ho scritto
-                sw.Flush()
-                'e chiudo
-                sw.Close()
+                Using sw As StreamWriter = File.AppendText(Nfile)
+                    sw.WriteLine(StringaDaSalvare)
+                    'butto fuori quello che gli ho scritto
+                    sw.Flush()
+                    'e chiudo
+                    sw.Close()
+                End Using
                 If Apri Then
                     ApriLink(Nfile)
                 End If

@@ -265,9 +265,9 @@ Module clsCheckCFPIVA
 
             If apiva = 0 Then CheckPartitaIVA = False
 
-            ' Longer strings pass this test. Only the first 11 characters take part in the
+            ' An Italian number has exactly 11 characters, all of which take part in the
             ' checksum.
-            If Len(PIVA) < 11 Then CheckPartitaIVA = False
+            If Len(PIVA) <> 11 Then CheckPartitaIVA = False
 
             Ctr = 1
 

@@ -34,6 +34,7 @@ Public Class frmAggiornamentoSpese
             DtaT.SelectCommand = DtcT
             DtbT = New OleDb.OleDbCommandBuilder(DtaT)
             DtaT.Fill(DtsT, "DOCUMENTOSPESA")
+            Conn.Close()
             grSpeseD.DataSource = DtsT
             grSpeseD.DataMember = "DOCUMENTOSPESA"
             grSpeseD.Update()
@@ -165,7 +166,7 @@ Public Class frmAggiornamentoSpese
                 ' Any error while moving the bar is ignored so the remaining rows are still
                 ' updated.
                 Try
-                    Pbar.Value = Numerici_item
+                    Pbar.Value = Pbar.Value + 1
                     Pbar.Refresh()
                 Catch ex As Exception
 

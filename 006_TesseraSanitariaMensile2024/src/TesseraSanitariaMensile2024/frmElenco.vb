@@ -79,6 +79,7 @@ Public Class frmElenco
                 Genera = New OleDb.OleDbCommandBuilder(Query)
                 .Fill(Ds, "DOCUMENTOSPESA")
             End With
+            Conn.Close()
 
             grSpese.DataSource = Ds
             grSpese.DataMember = "DOCUMENTOSPESA"
@@ -194,6 +195,7 @@ Public Class frmElenco
                         Kill(destinationPath)
                     Catch ex As Exception
                         MsgBox(ex.Message)
+                        Exit Sub
                     End Try
                 End If
                 ' Salva file excel

@@ -52,6 +52,9 @@ Public Class frmProprietario
 
                 If Not IsDBNull(rec("cfProprietarioTitolare").Value) Then txtCFDirettore.Text = rec("cfProprietarioTitolare").Value
                 If Not IsDBNull(rec("cfProprietario").Value) Then txtCF.Text = rec("cfProprietario").Value
+                ' Set before the options: choosing the type picks its default option, which the
+                ' saved record then overrides.
+                If Not IsDBNull(rec("Tipologia").Value) Then cmbTipo.Text = rec("Tipologia").Value
                 If Len(txtCFDirettore.Text) > 0 Then optTipof.Checked = True
                 If Not IsDBNull(rec("ente").Value) Then
                     If rec("ente").Value = True Then optTipoR.Checked = True
@@ -70,7 +73,6 @@ Public Class frmProprietario
                         txtSede.Text = Trim(Mid(rec("Opzionale1").Value, pos + 1, 3))
                     End If
                 End If
-                If Not IsDBNull(rec("Tipologia").Value) Then cmbTipo.Text = rec("Tipologia").Value
             End If
             rec.Close()
             rec = Nothing

@@ -101,6 +101,8 @@ Public Class frmRaccordoParcellazione
 
         Catch ex As Exception
             basGestioneErrore.GestioneErroreNet(0, ex.Message, "caricalista", False)
+            System.Windows.Forms.Cursor.Current = Cursors.Default
+            Me.Enabled = True
         End Try
     End Sub
 

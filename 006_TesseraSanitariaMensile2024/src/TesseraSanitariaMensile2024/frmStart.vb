@@ -35,7 +35,9 @@ Public NotInheritable Class frmStart
         customculture.NumberFormat.NumberDecimalSeparator = ","
         customculture.NumberFormat.NumberGroupSeparator = "."
         customculture.DateTimeFormat.DateSeparator = "/"
-        ' Set on this UI thread only; other threads keep the system culture.
+        ' Set on this UI thread only, for formatting and for the UI; other threads keep the
+        ' system culture.
+        Thread.CurrentThread.CurrentCulture = customculture
         Thread.CurrentThread.CurrentUICulture = customculture
 
         CodiceGuid = ""
@@ -93,7 +95,7 @@ Public NotInheritable Class frmStart
             sAppoggio = System.Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\ZallaFen\TesseraSanitariaMensile" & AnnoProgramma
 
             pathAllegati = sAppoggio & "\Allegati"
-            pathRicevute = sAppoggio & "\Ricevute"
+            pathRicevute = pathAllegati & "\Ricevute"
             CartellaDownload = sAppoggio & "\Allegati\Download"
 
             If Not (IO.Directory.Exists(pathAllegati)) Then
