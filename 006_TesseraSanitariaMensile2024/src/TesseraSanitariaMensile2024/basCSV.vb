@@ -72,7 +72,6 @@ Module basCSV
                 sw.Flush()
                 RS.MoveNext()
             Loop
-            sw.Close()
         End Using
     End Sub
 

@@ -45,8 +45,6 @@ Module basGestioneErrore
                     sw.WriteLine(StringaDaSalvare & " " & Now.ToString)
                     'butto fuori quello che gli ho scritto
                     sw.Flush()
-                    'e chiudo
-                    sw.Close()
                 End Using
             Catch ex As Exception
                 MsgBox("Impossibile scrivere nel file " & Cartella & "\TesseraSanitariaMA2024LOG.txt, " & ex.Message, MsgBoxStyle.Critical, "Controllo:")
@@ -66,8 +64,6 @@ Module basGestioneErrore
                     sw.WriteLine(StringaDaSalvare)
                     'butto fuori quello che gli ho scritto
                     sw.Flush()
-                    'e chiudo
-                    sw.Close()
                 End Using
                 If Apri Then
                     ApriLink(Nfile)
@@ -87,8 +83,6 @@ Module basGestioneErrore
                     sw.WriteLine(StringaDaSalvare)
                     'butto fuori quello che gli ho scritto
                     sw.Flush()
-                    'e chiudo
-                    sw.Close()
                 End Using
                 If Apri Then
                     ApriLink(Nfile)
