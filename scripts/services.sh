@@ -6,7 +6,7 @@ export TEMP="${TEMP:-${TMPDIR:-/tmp}}"   # the program unzips and writes its XML
 if [ -z "${DISPLAY:-}" ] || ! xdpyinfo >/dev/null 2>&1; then
   export DISPLAY=:99
   if ! xdpyinfo >/dev/null 2>&1; then
-    (Xvfb :99 -screen 0 1280x1024x24 -nolisten tcp >/dev/null 2>&1 &)
+    (Xvfb :99 -screen 0 1280x1024x24 -nolisten tcp -noreset >/dev/null 2>&1 &)
     for _ in $(seq 50); do xdpyinfo >/dev/null 2>&1 && break; sleep 0.1; done
   fi
 fi

@@ -90,7 +90,7 @@ Public Class ImportCSVTests
         Assert.Equal(" NUMERO E DATA FATTURA DA RIMBORSARE UGUALI A NUMERO E DATA DOCUMENTO", Valore("SELECT Anomalia FROM DOCUMENTISENZASPESA WHERE NumDocumento='F4'"))
         Assert.Equal("inviato 0", Valore("SELECT ANOMALIA || ' ' || (SELECT COUNT(*) FROM Spesa WHERE Ntestataspesa=" & inviato & ") FROM documentoSpesa WHERE Ntestata=" & inviato))
         For i = 1 To 50
-            If IO.File.Exists(xdg & "/aperto") Then Exit For
+            If IO.File.Exists(xdg & "/aperto") AndAlso IO.File.ReadAllText(xdg & "/aperto").EndsWith(vbLf) Then Exit For   ' written whole
             Threading.Thread.Sleep(100)
         Next
         Dim registro = IO.File.ReadAllLines(xdg & "/aperto")

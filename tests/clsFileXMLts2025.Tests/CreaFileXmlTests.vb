@@ -74,7 +74,7 @@ Public Class CreaFileXmlTests
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", xdg)
         Assert.Equal("", crea.SalvaFileXml(False, esterno))
         For i = 1 To 50
-            If IO.File.Exists(xdg & "/aperto") Then Exit For
+            If IO.File.Exists(xdg & "/aperto") AndAlso IO.File.ReadAllText(xdg & "/aperto").EndsWith(vbLf) Then Exit For   ' written whole
             Threading.Thread.Sleep(100)
         Next
         Assert.Contains("idSpesa", IO.File.ReadAllText(xdg & "/aperto"))
