@@ -8,7 +8,7 @@ Module basCostanti
     Public BaseConnStr As String = ""
     Public CodAnaAzienda As Long
     Public CartellaDtb As String = ""
-    Public PathAlllegati As String = ""
+    Public PathAllegati As String = ""
     Public ASL As Boolean
     Public ValidaFileXML As Boolean
     Public UtenteUI As String = ""

@@ -32,21 +32,19 @@ Module basGestioneErrore
     ''' </summary>
     Public Sub GestioneValidazione(ByVal StringaDaSalvare As String)
         Dim FileV As IO.StreamWriter
-        Dim Alfa As String
         Dim DirDati As String
         DirDati = GetSetting("TesseraSanitariaMAMensile2024", "Costanti", "CartellaLocale")
-        Alfa = DirDati
         Try
             Try
-                FileV = IO.File.CreateText(Alfa & "\TesseraSanitariaMA2025VAL.txt")
+                FileV = IO.File.CreateText(DirDati & "\TesseraSanitariaMA2025VAL.txt")
                 FileV.WriteLine(StringaDaSalvare & " " & Now.ToString)
                 FileV.Flush()
                 FileV.Close()
-                If IO.File.Exists(Alfa & "\TesseraSanitariaMA2025VAL.txt") Then
-                    ApriLink(Alfa & "\TesseraSanitariaMA2025VAL.txt")
+                If IO.File.Exists(DirDati & "\TesseraSanitariaMA2025VAL.txt") Then
+                    ApriLink(DirDati & "\TesseraSanitariaMA2025VAL.txt")
                 End If
             Catch ex As Exception
-                MsgBox("Impossibile scrivere nel file " & Alfa & "\TesseraSanitariaMA2025VAL.txt, " & ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Controllo:")
+                MsgBox("Impossibile scrivere nel file " & DirDati & "\TesseraSanitariaMA2025VAL.txt, " & ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Controllo:")
             End Try
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Controllo:")

@@ -15,10 +15,10 @@ Public Class clsCreaFilexml
     ''' Base is opened only when closed (State 0). If it is already open, a different mBaseConnStr
     ''' is stored but not used for it.
     ''' </summary>
-    Public Sub InzializzaDLL(ByVal mBaseConnStr As String, ByVal mCodAnaAzienda As Long, ByVal mCartellaDtb As String, ByVal mPathAlllegati As String, ByVal perASL As Boolean, mValidaFileXML As Boolean, ByVal mUtenteUI As String, ByVal mGuidProgramma As String)
-        Dim forazValidazione As String
+    Public Sub InzializzaDLL(ByVal mBaseConnStr As String, ByVal mCodAnaAzienda As Long, ByVal mCartellaDtb As String, ByVal mPathAllegati As String, ByVal perASL As Boolean, mValidaFileXML As Boolean, ByVal mUtenteUI As String, ByVal mGuidProgramma As String)
+        Dim forzaValidazione As String
         Try
-            forazValidazione = GetSetting("TesseraSanitariaMAMensile2024", "Costanti", "ForzaVal")
+            forzaValidazione = GetSetting("TesseraSanitariaMAMensile2024", "Costanti", "ForzaVal")
             UtenteUI = mUtenteUI
             GuidProgramma = mGuidProgramma
             If Base.State = 0 Then
@@ -28,13 +28,13 @@ Public Class clsCreaFilexml
             End If
             ValidaFileXML = mValidaFileXML
             ' Any non-empty ForzaVal setting turns validation off, whatever mValidaFileXML says.
-            If Len(forazValidazione) > 0 Then
+            If Len(forzaValidazione) > 0 Then
                 ValidaFileXML = False
             End If
             CodAnaAzienda = mCodAnaAzienda
             BaseConnStr = mBaseConnStr
             CartellaDtb = mCartellaDtb
-            PathAlllegati = mPathAlllegati
+            PathAllegati = mPathAllegati
             ASL = perASL
         Catch ex As Exception
             GestioneErroreNet(0, ex.Message, "ApriFileXml")
@@ -47,12 +47,9 @@ Public Class clsCreaFilexml
         Dim strIntestazione As String
         Dim strFineAttivita As String
         Dim NomeFileFinale As String
-        Dim KKK As IO.StreamWriter
+        Dim FileXml As IO.StreamWriter
         Dim NomeFileXML As String
         Dim StrDirTemp As String
-        Dim strC As String
-        Dim strD As String
-        Dim strE As String
         ' Cleared first and set only after the file loads, so a failed call leaves no stale path.
         NomeFileXmlFinale = ""
         Try
@@ -111,16 +108,13 @@ Public Class clsCreaFilexml
             strIntestazione = "<precompilata xsi:noNamespaceSchemaLocation=" & Chr(34) & "730_precompilata_new.xsd" & Chr(34) & " xmlns:xsi=" & Chr(34) & "http://www.w3.org/2001/XMLSchema-instance" & Chr(34) & ">"
             strFineAttivita = "</precompilata>"
 
-            strC = strInizioHeader
-            strD = strIntestazione
-            strE = strFineAttivita
-            strContenuto = strC & Environment.NewLine & strD & Environment.NewLine & strE
+            strContenuto = strInizioHeader & Environment.NewLine & strIntestazione & Environment.NewLine & strFineAttivita
 
-            KKK = IO.File.CreateText(NomeFileFinale)
-            KKK.WriteLine(strContenuto)
+            FileXml = IO.File.CreateText(NomeFileFinale)
+            FileXml.WriteLine(strContenuto)
 
-            KKK.Flush()
-            KKK.Close()
+            FileXml.Flush()
+            FileXml.Close()
 
             ' Later sections go into this in-memory document. The file on disk is rewritten only
             ' by SalvaFileXml.
@@ -221,12 +215,12 @@ Public Class clsCreaFilexml
                 ' Without the dialog an existing name gets a prefix with no space before it:
                 ' "copia 0X.zip", then "copia 1X.zip". It gives up once "copia 0" to "copia 99"
                 ' are all taken.
-                NomeZip = PathAlllegati & "\" & NomeZip
+                NomeZip = PathAllegati & "\" & NomeZip
 
                 If System.IO.File.Exists(NomeZip) = True Then
 
                     While System.IO.File.Exists(NomeZip) = True
-                        NomeZip = PathAlllegati & "\copia " & Puntatore & NomeZipS
+                        NomeZip = PathAllegati & "\copia " & Puntatore & NomeZipS
 
                         Puntatore = Puntatore + 1
                         If Puntatore > 100 Then

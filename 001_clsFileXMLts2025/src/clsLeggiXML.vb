@@ -5,37 +5,37 @@ Public Class clsLeggiXML
     ''' from the previous hit.
     ''' </summary>
     Public Function CercaInfileXml(ByVal StrDaCercare As String, ByVal mNomeFileXml As String, ByVal NomeTag As String) As Boolean
-        Dim XMLa As Chilkat.Xml
-        Dim XMLSOTTO As Chilkat.Xml
-        Dim XMLSOTTO1 As Chilkat.Xml
+        Dim XmlFile As Chilkat.Xml
+        Dim XmlDa As Chilkat.Xml
+        Dim XmlTrovato As Chilkat.Xml
         Try
 
             Dim success As Boolean
 
-            XMLa = New Chilkat.Xml
-            success = XMLa.LoadXmlFile(mNomeFileXml)
+            XmlFile = New Chilkat.Xml
+            success = XmlFile.LoadXmlFile(mNomeFileXml)
 
             If (success <> True) Then
-                GestioneErroreNet(0, XMLa.LastErrorText, "CercaInfileXml")
+                GestioneErroreNet(0, XmlFile.LastErrorText, "CercaInfileXml")
                 Exit Function
             End If
 
-            XMLSOTTO = XMLa.GetSelf()
-            XMLSOTTO1 = XMLa.SearchAllForContent(XMLSOTTO, StrDaCercare)
+            XmlDa = XmlFile.GetSelf()
+            XmlTrovato = XmlFile.SearchAllForContent(XmlDa, StrDaCercare)
 
-            Do Until XMLSOTTO1 Is Nothing
-                If XMLSOTTO1.Tag = NomeTag Then
+            Do Until XmlTrovato Is Nothing
+                If XmlTrovato.Tag = NomeTag Then
                     CercaInfileXml = True
                     Exit Function
                 Else
                     ' A match inside dataPagamento counts whatever NomeTag is.
-                    If XMLSOTTO1.Tag = "dataPagamento" Then
+                    If XmlTrovato.Tag = "dataPagamento" Then
                         CercaInfileXml = True
                         Exit Function
                     End If
                 End If
-                XMLSOTTO = XMLSOTTO1
-                XMLSOTTO1 = XMLa.SearchAllForContent(XMLSOTTO, StrDaCercare)
+                XmlDa = XmlTrovato
+                XmlTrovato = XmlFile.SearchAllForContent(XmlDa, StrDaCercare)
             Loop
 
         Catch ex As Exception
