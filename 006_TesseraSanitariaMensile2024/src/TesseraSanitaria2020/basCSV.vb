@@ -11,19 +11,19 @@ Module basCSV
         Dim t As Short
         Dim NomeFile As String
         Dim esitoDialogo As DialogResult
-        Dim FolderBrowserDialog1 As New SaveFileDialog()
+        Dim SaveFileDialog1 As New SaveFileDialog()
         Dim Appoggio As IO.StreamWriter
         Dim Rgh As String = ""
 
         If Len(NomeFileP) = 0 Then
-            FolderBrowserDialog1.DefaultExt = "csv"
-            FolderBrowserDialog1.Filter = "CSV(*.csv)|*.csv"
-            FolderBrowserDialog1.FileName = NomeFileproposto
-            esitoDialogo = FolderBrowserDialog1.ShowDialog(FormPadre)
+            SaveFileDialog1.DefaultExt = "csv"
+            SaveFileDialog1.Filter = "CSV(*.csv)|*.csv"
+            SaveFileDialog1.FileName = NomeFileproposto
+            esitoDialogo = SaveFileDialog1.ShowDialog(FormPadre)
             If esitoDialogo = System.Windows.Forms.DialogResult.Cancel Then
                 NomeFile = ""
             Else
-                NomeFile = FolderBrowserDialog1.FileName
+                NomeFile = SaveFileDialog1.FileName
             End If
         Else
             NomeFile = NomeFileP

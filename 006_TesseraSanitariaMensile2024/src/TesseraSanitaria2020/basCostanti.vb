@@ -63,7 +63,7 @@ Module basCostanti
         Return Tmp
     End Function
 
-    Public Function CostriusciStringaConnessione(ByVal PathD As String) As String
+    Public Function CostruisciStringaConnessione(ByVal PathD As String) As String
         Return "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & PathD & ";Jet OLEDB:Database Password=<DB_PASSWORD>;"
     End Function
 
@@ -95,7 +95,6 @@ Module basCostanti
     ''' </summary>
     Public Sub ApriLink(ByVal ILink As String)
         Dim Proc As New Process()
-        Dim sysPath = Environment.GetFolderPath(Environment.SpecialFolder.System)
         Try
             Proc.StartInfo.FileName = (ILink)
             Proc.StartInfo.Arguments = ("")
@@ -205,8 +204,6 @@ Module basCostanti
 
     'passaggio della data/ora in formato utility IB                                                   
     Public Function Rora(ByVal Oraf As DateTime, Optional ByVal TipoServer As String = "") As String
-        Dim tmp As String
-        tmp = TipoServer
         Select Case TipoServer
             Case "Microsoft SQL Server", "SI"
                 Rora = "#" + Format(Oraf, "yyyy/MM/dd") + " " & FormatDateTime(Oraf, DateFormat.LongTime) + "#"
@@ -217,8 +214,6 @@ Module basCostanti
     '--------------------------------------------------------------------------------------------------------
     Public Function DQ(ByVal DataVB As Date, Optional ByVal Formato As String = "MM/dd/yyyy", Optional ByVal TipoServer As String = "") As String
         '2009.02.05 - Controllo per utilizzare yyyy/MM/dd se lo script sotto SQL Server
-        Dim tmp As String
-        tmp = TipoServer
         Select Case TipoServer
             Case "Microsoft SQL Server", "SI"
                 DQ = "'" + Format(DataVB, "yyyy/MM/dd") + "'"

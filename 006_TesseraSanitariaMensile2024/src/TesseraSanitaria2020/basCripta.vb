@@ -13,11 +13,9 @@ Module basCripta
     Public Function Cripta(ByVal CF As String) As String
         Dim Tmp As String = ""
         Try
-            Dim DatiIn As String = CF
             Dim ValoreCriptato As String
             Dim RsaCriptoProvider As New RSACryptoServiceProvider
             Dim InBytes As Byte()
-            Dim UniCoder As New UnicodeEncoding
             Dim CertificatoPubblico As New X509Certificate2
             'comunque il caricamento della chiave attiva il provider
             'senza questo, l'encrypto dava errore
@@ -26,7 +24,7 @@ Module basCripta
             ' The certificate key replaces the provider created above.
             RsaCriptoProvider = CertificatoPubblico.PublicKey.Key
 
-            InBytes = UnicodeEncoding.UTF8.GetBytes(DatiIn)
+            InBytes = UnicodeEncoding.UTF8.GetBytes(CF)
             Dim OutBytes As Byte() = RsaCriptoProvider.Encrypt(InBytes, False) 'Qui cripto 
 
             ValoreCriptato = Convert.ToBase64String(OutBytes)

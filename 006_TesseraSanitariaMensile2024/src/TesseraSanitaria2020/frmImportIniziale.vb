@@ -17,12 +17,12 @@ Public Class frmImportIniziale
 
             ' GetSetting reads the per-user VB program settings; the "" default makes a missing
             ' key count as not configured.
-            Dim strPath As String = GetSetting("AbacoUI", "Costanti", "Connessione", "")
+            Dim strConnAbaco As String = GetSetting("AbacoUI", "Costanti", "Connessione", "")
             Dim strConnFT As String = GetSetting("Gestionale", "Costanti", "Connessione", "")
             Dim strConnPA As String = GetSetting("Parcellazione", "Costanti", "Connessione", "")
 
             ' The enterprise import is gated on the AbacoUI connection.
-            If Len(strPath) > 0 Then
+            If Len(strConnAbaco) > 0 Then
                 cmbImportMAA.Enabled = True
             End If
 
@@ -50,8 +50,8 @@ Public Class frmImportIniziale
         Try
             ' Shown modally with this form as owner, so the user returns here when the import
             ' window closes.
-            Dim file As New frmImportCSV
-            file.ShowDialog(Me)
+            Dim frm As New frmImportCSV
+            frm.ShowDialog(Me)
         Catch ex As Exception
             ' The routine name passed here labels where the error came from.
             GestioneErroreNet(0, ex.Message, "ImportaCSV", False)

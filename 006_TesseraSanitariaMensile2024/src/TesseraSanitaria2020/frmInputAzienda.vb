@@ -35,7 +35,6 @@ Public Class frmInputAzienda
         Try
 
             Dim rec As New Recordset
-            Dim RecCC As New Recordset
             ' Column order is cf, denominazione, CODICEAZ, PIVA. The other handlers read Cells(2)
             ' as the code and Cells(3) as the partita IVA, so this order must match the grid
             ' layout.
@@ -178,7 +177,7 @@ Public Class frmInputAzienda
         Try
 
             Dim Riga As Janus.Windows.GridEX.GridEXRow = rptcLista.GetRow()
-            Dim strStampa As New frmElenco
+            Dim frm As New frmElenco
 
             If Riga Is Nothing Then
                 Exit Sub
@@ -190,7 +189,7 @@ Public Class frmInputAzienda
             PIVAProprietario = Riga.Cells.Item(3).Value
             ' Opened modeless, unlike the other forms here, so this list stays usable while it is
             ' open.
-            strStampa.Show(Me)
+            frm.Show(Me)
 
         Catch ex As Exception
             GestioneErroreNet(0, ex.Message, "cmdGestioneFattureElettroniche_Click", False)
@@ -251,7 +250,7 @@ Public Class frmInputAzienda
     Private Sub cmdModifica_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdModifica.Click
         Try
 
-            Dim strStampa As New frmProprietario
+            Dim frm As New frmProprietario
             Dim Riga As Janus.Windows.GridEX.GridEXRow = rptcLista.GetRow()
             Dim IndiceRiga As Int16
 
@@ -263,7 +262,7 @@ Public Class frmInputAzienda
             PIVAProprietario = Riga.Cells.Item(3).Value
             ' Keep the row index so the reload reselects the edited row.
             IndiceRiga = Riga.RowIndex
-            Call strStampa.ShowDialog(Me)
+            Call frm.ShowDialog(Me)
             Call CaricaListaAziende(IndiceRiga)
         Catch ex As Exception
             GestioneErroreNet(0, ex.Message, "cmdModifica_Click", False)

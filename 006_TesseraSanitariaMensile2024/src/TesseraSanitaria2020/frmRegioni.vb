@@ -36,12 +36,11 @@ Public Class frmRegioni
             ' default layout.
             Try
                 Dim colonna As GridEXColumn
-                colonna = New GridEXColumn
-                colonna = DirectCast(rptcListaRic.RootTable.Columns(0), GridEXColumn)
+                colonna = rptcListaRic.RootTable.Columns(0)
                 colonna.Width = 70
                 rptcListaRic.RootTable.SortKeys.Add(colonna)
 
-                colonna = DirectCast(rptcListaRic.RootTable.Columns(1), GridEXColumn)
+                colonna = rptcListaRic.RootTable.Columns(1)
                 colonna.Width = 250
             Catch ex As Exception
             End Try

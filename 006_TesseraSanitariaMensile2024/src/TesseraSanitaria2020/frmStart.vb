@@ -63,13 +63,13 @@ Public NotInheritable Class frmStart
 
         ' With no saved path, a default under CommonApplicationData is used and stored.
         If Trim(PosFileDtb) = "" Then
-            CartellaDtb = GetFolderPath(SpecialFolder.CommonApplicationData) & "\ZallaFen\TesseraSanitaria" & CInt(AnnoProgramma)
+            CartellaDtb = GetFolderPath(SpecialFolder.CommonApplicationData) & "\ZallaFen\TesseraSanitaria" & AnnoProgramma
             PosFileDtb = CartellaDtb & "\Dati.mdb"
             SaveSetting("TesseraSanitariaMA2020", "Costanti", "Connessione", PosFileDtb)
         End If
 
         If File.Exists(PosFileDtb) Then
-            StrConnessione = CostriusciStringaConnessione(PosFileDtb)
+            StrConnessione = CostruisciStringaConnessione(PosFileDtb)
             Base.ConnectionString = StrConnessione
             CartellaDtb = Path.GetDirectoryName(PosFileDtb)
 
@@ -84,7 +84,7 @@ Public NotInheritable Class frmStart
                 SaveSetting("TesseraSanitariaMA2020", "Costanti", "Connessione", openfiledialogDatabase.FileName)
                 PosFileDtb = openfiledialogDatabase.FileName
                 CartellaDtb = Path.GetDirectoryName(PosFileDtb)
-                StrConnessione = CostriusciStringaConnessione(PosFileDtb)
+                StrConnessione = CostruisciStringaConnessione(PosFileDtb)
                 Base.ConnectionString = StrConnessione
             Else
                 End
