@@ -62,7 +62,7 @@ Public Class AvvioTests
         IO.Directory.CreateDirectory(cartella)
         Dim dati = InstallaDatabase(cartella)
         Dim cn As New ADODB.Connection
-        cn.Open(CostriusciStringaConnessioneAccess(dati))
+        cn.Open(CostruisciStringaConnessioneAccess(dati))
         cn.Execute("INSERT INTO PROPRIETARIO (DENOMINAZIONE, cfProprietario, pIva, TIPOLOGIA, ELIMINATA) VALUES ('Studio Rossi', 'RSSMRA80A01H501U', '01234567890', 'Odontoiatra', 0)")
         cn.Execute("INSERT INTO PROPRIETARIO (DENOMINAZIONE, cfProprietario, pIva, TIPOLOGIA, ELIMINATA) VALUES ('Studio chiuso', 'VRDLGI70A01H501X', '09876543210', 'Medico', -1)")
         cn.Close()

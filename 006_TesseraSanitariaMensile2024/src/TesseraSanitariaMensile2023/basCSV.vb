@@ -25,8 +25,7 @@ Module basCSV
 
             Result = chiamaFile.ShowDialog(FormPadre) 'apre la finestra di dialogo
 
-            ' 2 is DialogResult.Cancel.
-            If Result = 2 Then
+            If Result = DialogResult.Cancel Then
                 ' Action if CANCEL button is pushed. 
                 NomeFileCSV = ""
             Else
@@ -150,7 +149,7 @@ Module basCSV
                 cmd.Parameters.Append(cmd.CreateParameter("DISPOSITIVO", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , csv.GetCell(counter_riga, 6)))
                 cmd.Parameters.Append(cmd.CreateParameter("NUMDOCUMENTO", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 255, If(csv.GetCell(counter_riga, 7), "")))
                 cmd.Parameters.Append(cmd.CreateParameter("PROTOCOLLO", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 255, If(PROTOCOLLO, "")))
-                rs.Open(cmd, , 1, 1)
+                rs.Open(cmd, , ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                 If rs.EOF = False Then
                     ' Only the first matching record is used.
                     Ntestata = rs.Fields("Ntestata").Value
@@ -161,7 +160,7 @@ Module basCSV
                 ' TIPO OPERAZIONE NON ESEGUITA 
                 If Ntestata <> -1 Then
                     rs = New ADODB.Recordset
-                    rs.Open("SELECT * FROM DOCUMENTOSPESA  WHERE CODICEAZ=" & CodAnaAzienda & " AND NTESTATA=" & Ntestata & "", Base, 1, 3)
+                    rs.Open("SELECT * FROM DOCUMENTOSPESA  WHERE CODICEAZ=" & CodAnaAzienda & " AND NTESTATA=" & Ntestata & "", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
 
                     If rs.EOF = False Then
                         ' Error text longer than 255 characters is cut to 255.

@@ -88,15 +88,15 @@ Errore:
             Dim rsP As New ADODB.Recordset
             Dim rsS As New ADODB.Recordset
             Dim strConnessione As String
-            Dim Val As String
+            Dim Forzatura As String
             Dim PathDati As String
             Dim sRip As String = ""
 
             ' The import runs only while PROPRIETARIO is empty. A non-empty
             ' ForzaturaAnnoPrecedente setting forces it even when owners already exist.
-            Val = GetSetting("TesseraSanitariaMAMensile2023", "Costanti", "ForzaturaAnnoPrecedente", "")
-            If Len(Val) = 0 Then
-                rsP.Open("SELECT TOP 1 * FROM PROPRIETARIO", Base, 1, 1)
+            Forzatura = GetSetting("TesseraSanitariaMAMensile2023", "Costanti", "ForzaturaAnnoPrecedente", "")
+            If Len(Forzatura) = 0 Then
+                rsP.Open("SELECT TOP 1 * FROM PROPRIETARIO", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                 If Not rsP.EOF Then
                     rsP.Close()
                     rsP = Nothing
@@ -112,24 +112,24 @@ Errore:
 
             If Len(strConnessione) > 0 Then
                 If File.Exists(strConnessione) Then
-                    sRip = CostriusciStringaConnessioneAccess(strConnessione)
+                    sRip = CostruisciStringaConnessioneAccess(strConnessione)
                     cnS.ConnectionString = sRip
 
                     PathDati = Path.GetDirectoryName(strConnessione)
 
-                    sRip = CostriusciStringaConnessioneAccess(strConnessione)
+                    sRip = CostruisciStringaConnessioneAccess(strConnessione)
                     cnS.ConnectionString = sRip
                     cnS.Open()
 
                     rsS = New ADODB.Recordset
                     ' Owners flagged as deleted in the previous year are not carried over.
-                    rsS.Open("SELECT * FROM PROPRIETARIO WHERE ELIMINATA=0", cnS, 1, 1)
+                    rsS.Open("SELECT * FROM PROPRIETARIO WHERE ELIMINATA=0", cnS, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                     While Not rsS.EOF
                         rsP = New ADODB.Recordset
                         ' Single quotes are doubled so the tax code stays inside the SQL literal.
-                        ' Lock type 3 makes the recordset updatable for AddNew. An owner already
+                        ' The optimistic lock makes the recordset updatable for AddNew. An owner already
                         ' in the current database is not added again.
-                        rsP.Open("SELECT TOP 1 * FROM PROPRIETARIO WHERE cfProprietario='" & Replace(rsS.Fields("cfProprietario").Value & "", "'", "''") & "'", Base, 1, 3)
+                        rsP.Open("SELECT TOP 1 * FROM PROPRIETARIO WHERE cfProprietario='" & Replace(rsS.Fields("cfProprietario").Value & "", "'", "''") & "'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
                         If rsP.EOF Then
                             rsP.AddNew()
 
@@ -261,7 +261,6 @@ Errore:
 
         Sql = "SELECT TOP 10 " & Stringa & " FROM [" & Tabella & "] ORDER BY " & Stringa
 
-        Sql = Sql & ""
 
         Db.Open(Sql, Base, 3, 1)
         If Err.Number <> 0 Then
@@ -306,7 +305,7 @@ Errore:
 
         VerificaEsistenzaTabella = True
         Try
-            Db.Open("SELECT TOP 1 * FROM " & NOME & "", Base, 1, 1)
+            Db.Open("SELECT TOP 1 * FROM " & NOME & "", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
             Db.Close()
         Catch ex As Exception
             VerificaEsistenzaTabella = False
@@ -323,7 +322,7 @@ Errore:
         Dim Trovato As Boolean = False
 
         Dim RS As New ADODB.Recordset
-        RS.Open("[" & Tabella & "]", Base, 1, 1)
+        RS.Open("[" & Tabella & "]", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
         Dim c As ADODB.Field
         For Each c In RS.Fields
             If UCase(c.Name) = UCase(NOME) Then
@@ -346,7 +345,7 @@ Errore:
         Dim rs As ADODB.Recordset
 
         rs = New ADODB.Recordset
-        rs.Open("SELECT * FROM REGIONI WHERE CODICE='601'", Base, 1, 3)
+        rs.Open("SELECT * FROM REGIONI WHERE CODICE='601'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
         If rs.EOF Then
             rs.AddNew()
             rs.Fields("Codice").Value = "601"
@@ -357,7 +356,7 @@ Errore:
         rs = Nothing
 
         rs = New ADODB.Recordset
-        rs.Open("SELECT * FROM REGIONI WHERE CODICE='602'", Base, 1, 3)
+        rs.Open("SELECT * FROM REGIONI WHERE CODICE='602'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
         If rs.EOF Then
             rs.AddNew()
             rs.Fields("Codice").Value = "602"
@@ -368,7 +367,7 @@ Errore:
         rs = Nothing
 
         rs = New ADODB.Recordset
-        rs.Open("SELECT * FROM REGIONI WHERE CODICE='604'", Base, 1, 3)
+        rs.Open("SELECT * FROM REGIONI WHERE CODICE='604'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
         If rs.EOF Then
             rs.AddNew()
             rs.Fields("Codice").Value = "604"
@@ -379,7 +378,7 @@ Errore:
         rs = Nothing
 
         rs = New ADODB.Recordset
-        rs.Open("SELECT * FROM REGIONI WHERE CODICE='250'", Base, 1, 3)
+        rs.Open("SELECT * FROM REGIONI WHERE CODICE='250'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
         If rs.EOF Then
             rs.AddNew()
             rs.Fields("Codice").Value = "250"
@@ -390,7 +389,7 @@ Errore:
         rs = Nothing
 
         rs = New ADODB.Recordset
-        rs.Open("SELECT * FROM REGIONI WHERE CODICE='603'", Base, 1, 3)
+        rs.Open("SELECT * FROM REGIONI WHERE CODICE='603'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
         If rs.EOF Then
             rs.AddNew()
             rs.Fields("Codice").Value = "603"
@@ -436,7 +435,7 @@ Errore:
             Dim rs As ADODB.Recordset
 
             rs = New ADODB.Recordset
-            rs.Open("SELECT * FROM PROPRIETARIO WHERE CODICEAZ=" & CodAnaAzienda & "", Base, 1, 1)
+            rs.Open("SELECT * FROM PROPRIETARIO WHERE CODICEAZ=" & CodAnaAzienda & "", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
             If Not rs.EOF Then
                 StringaControlloSpesa = StringaControlloSpesa & " " & rs.Fields("TIPOLOGIA").Value
                 Select Case rs.Fields("TIPOLOGIA").Value
@@ -566,8 +565,8 @@ Errore:
     ''' <summary>
     ''' Builds a Jet 4.0 OLE DB connection string, which is available only to 32-bit processes.
     ''' </summary>
-    Public Function CostriusciStringaConnessioneAccess(ByVal PathD As String) As String
-        CostriusciStringaConnessioneAccess = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & PathD & ";Jet OLEDB:Database Password=DATABASE_PASSWORD_PLACEHOLDER;"
+    Public Function CostruisciStringaConnessioneAccess(ByVal PathD As String) As String
+        CostruisciStringaConnessioneAccess = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & PathD & ";Jet OLEDB:Database Password=DATABASE_PASSWORD_PLACEHOLDER;"
     End Function
 
 End Module

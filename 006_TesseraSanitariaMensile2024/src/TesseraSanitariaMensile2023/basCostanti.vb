@@ -272,11 +272,11 @@ Module basCostanti
                 Exit Function
             End If
 
-            Dim unzppedCount As Integer
+            Dim unzippedCount As Integer
             ' Unzip returns -1 on error. The check below still runs, so a CSV left in TEMP by an
             ' earlier extraction can be returned.
-            unzppedCount = chilkatZipFat.Unzip(pathunzip)
-            If unzppedCount <> -1 Then
+            unzippedCount = chilkatZipFat.Unzip(pathunzip)
+            If unzippedCount <> -1 Then
             Else
                 MsgBox(chilkatZipFat.LastErrorText)
             End If
@@ -373,7 +373,7 @@ Module basCostanti
 
                 ' Cursor 1 (keyset) with lock 3 (optimistic) gives an updatable recordset, which
                 ' AddNew and Update need.
-                RsAggiornamento.Open("SELECT * FROM COSTANTI WHERE CODICE='AGGIORNAMENTO'", Base, 1, 3)
+                RsAggiornamento.Open("SELECT * FROM COSTANTI WHERE CODICE='AGGIORNAMENTO'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
 
                 ' On the first run the row is only created with today's date, so the first
                 ' automatic launch happens the next day.
@@ -427,7 +427,7 @@ Module basCostanti
                 ' The date is stamped even when the updater executable was not found. ApriLink
                 ' does not wait for the updater to finish. A manual run does not create the row
                 ' when it is missing.
-                RsAggiornamento.Open("SELECT * FROM COSTANTI WHERE CODICE='AGGIORNAMENTO'", Base, 1, 3)
+                RsAggiornamento.Open("SELECT * FROM COSTANTI WHERE CODICE='AGGIORNAMENTO'", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
                 If RsAggiornamento.EOF = False Then
 
                     RsAggiornamento.Fields("Codice").Value = "AGGIORNAMENTO"
@@ -493,7 +493,7 @@ Module basCostanti
             CmdFattura.ActiveConnection = Base
             CmdFattura.CommandText = "SELECT * FROM DOCUMENTISENZASPESA WHERE DATAEMISSIONE=" & DQ(CDate(DataFatt)) & " AND NumDocumento=? AND CODICEAZ=" & CodAnaAzienda & ""
             CmdFattura.Parameters.Append(CmdFattura.CreateParameter("NumDocumento", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 255, If(Nfatt, "")))
-            RsFAttura.Open(CmdFattura, , 1, 1)
+            RsFAttura.Open(CmdFattura, , ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
 
             If RsFAttura.EOF = False Then
                 ControlloFatturaGiaPresente = True

@@ -11,14 +11,11 @@ Module basCripta
         Cripta = ""
 
         Try
-            Dim input As String = CF
             Dim enciphered() As Byte
-            Dim response As String
 
 
             Dim rsaService As New System.Security.Cryptography.RSACryptoServiceProvider
-            Dim keyCipher As Byte()
-            Dim byteConverter As New System.Text.UnicodeEncoding()
+            Dim plainBytes As Byte()
             Dim myCert As System.Security.Cryptography.X509Certificates.X509Certificate2
 
             'Import the certificate
@@ -28,14 +25,13 @@ Module basCripta
             rsaService = myCert.PublicKey.Key()
 
             'encrypt the string using the public key 
-            keyCipher = (Text.Encoding.UTF8.GetBytes(input))
+            plainBytes = (Text.Encoding.UTF8.GetBytes(CF))
             ' False selects PKCS#1 v1.5 padding. The UTF-8 input must be at most the key size in
             ' bytes minus 11, and the random padding makes each result different.
-            enciphered = rsaService.Encrypt(keyCipher, False)
+            enciphered = rsaService.Encrypt(plainBytes, False)
 
             'convert bytes in base64 string.
-            response = Convert.ToBase64String(enciphered)
-            Cripta = response
+            Cripta = Convert.ToBase64String(enciphered)
         Catch ex As Exception
             GestioneErroreNet(0, ex.Message, "Cripta", False)
         End Try

@@ -84,33 +84,33 @@ Module basCSV
         Try
             Dim FileIn As String
             FileIn = basCostanti.ApriFileCSV(NFile, False)
-            Dim JsonAO As Csv
-            JsonAO = New Csv()
+            Dim csvErrori As Csv
+            csvErrori = New Csv()
             Dim TROVATO As Long
             Dim RD As ADODB.Recordset
             RD = New ADODB.Recordset
-            JsonAO.HasColumnNames = True
-            Dim successFlag = JsonAO.LoadFile(FileIn)
+            csvErrori.HasColumnNames = True
+            Dim successFlag = csvErrori.LoadFile(FileIn)
             ' Return value is True for success and False for failure.
             If (successFlag <> True) Then
-                MsgBox(JsonAO.LastErrorText)
+                MsgBox(csvErrori.LastErrorText)
             Else
                 Dim K As Integer
                 Base.Close()
                 Base.Open()
-                For K = 0 To JsonAO.NumRows - 1
+                For K = 0 To csvErrori.NumRows - 1
                     ' -1 means no document under this PROTOCOLLO matched the row.
                     TROVATO = -1
                     RD = New ADODB.Recordset
                     Dim Cmd As New ADODB.Command
                     Cmd.ActiveConnection = Base
                     Cmd.CommandText = "SELECT * FROM DOCUMENTISENZASPESA WHERE PIVA=? AND DATAEMISSIONE=? AND DISPOSITIVO=? AND NUMDOCUMENTO=? AND PROTOCOLLO=?"
-                    Cmd.Parameters.Append(Cmd.CreateParameter("PIVA", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 255, JsonAO.GetCell(K, 4) & ""))
+                    Cmd.Parameters.Append(Cmd.CreateParameter("PIVA", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 255, csvErrori.GetCell(K, 4) & ""))
                     ' CDate and CDbl throw on an unparsable cell. The outer handler then ends the
                     ' whole import, and rows already updated keep their changes.
-                    Cmd.Parameters.Append(Cmd.CreateParameter("DATAEMISSIONE", ADODB.DataTypeEnum.adDate, ADODB.ParameterDirectionEnum.adParamInput, , CDate(JsonAO.GetCell(K, 5))))
-                    Cmd.Parameters.Append(Cmd.CreateParameter("DISPOSITIVO", ADODB.DataTypeEnum.adDouble, ADODB.ParameterDirectionEnum.adParamInput, , CDbl(JsonAO.GetCell(K, 6))))
-                    Cmd.Parameters.Append(Cmd.CreateParameter("NUMDOCUMENTO", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 255, JsonAO.GetCell(K, 7) & ""))
+                    Cmd.Parameters.Append(Cmd.CreateParameter("DATAEMISSIONE", ADODB.DataTypeEnum.adDate, ADODB.ParameterDirectionEnum.adParamInput, , CDate(csvErrori.GetCell(K, 5))))
+                    Cmd.Parameters.Append(Cmd.CreateParameter("DISPOSITIVO", ADODB.DataTypeEnum.adDouble, ADODB.ParameterDirectionEnum.adParamInput, , CDbl(csvErrori.GetCell(K, 6))))
+                    Cmd.Parameters.Append(Cmd.CreateParameter("NUMDOCUMENTO", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 255, csvErrori.GetCell(K, 7) & ""))
                     Cmd.Parameters.Append(Cmd.CreateParameter("PROTOCOLLO", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 255, PROTOCOLLO & ""))
                     RD.Open(Cmd, , ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                     If RD.EOF = False Then
@@ -126,7 +126,7 @@ Module basCSV
                         If RD.EOF = False Then
                             ' Keeps at most 255 characters; a 300-character message is cut to its
                             ' first 255.
-                            RD.Fields("ANOMALIA").Value = Mid(JsonAO.GetCell(K, 10), 1, 255)
+                            RD.Fields("ANOMALIA").Value = Mid(csvErrori.GetCell(K, 10), 1, 255)
                             ' Clearing inviato marks the document as not yet sent.
                             RD.Fields("inviato").Value = False
                             RD.Update()

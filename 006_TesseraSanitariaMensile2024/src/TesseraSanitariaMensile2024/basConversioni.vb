@@ -149,13 +149,13 @@ Errore:
             If Len(PathExBase) > 0 Then
 
                 If File.Exists(PathExBase) Then
-                    strConnessione = CostriusciStringaConnessioneAccess(PathExBase)
+                    strConnessione = CostruisciStringaConnessioneAccess(PathExBase)
 
                     MyCn.ConnectionString = strConnessione
 
                     PathExeB = Path.GetDirectoryName(PathExBase)
 
-                    strConnessione = CostriusciStringaConnessioneAccess(PathExBase)
+                    strConnessione = CostruisciStringaConnessioneAccess(PathExBase)
 
                     MyCn.ConnectionString = strConnessione
                     MyCn.Open()
@@ -611,8 +611,8 @@ Errore:
     ''' Builds a Jet 4.0 connection string for the Access database at PathD with the database
     ''' password; the Jet 4.0 provider is available only to 32-bit processes.
     ''' </summary>
-    Public Function CostriusciStringaConnessioneAccess(ByVal PathD As String) As String
-        CostriusciStringaConnessioneAccess = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & PathD & ";Jet OLEDB:Database Password=YOUR_DB_PASSWORD;"
+    Public Function CostruisciStringaConnessioneAccess(ByVal PathD As String) As String
+        CostruisciStringaConnessioneAccess = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & PathD & ";Jet OLEDB:Database Password=YOUR_DB_PASSWORD;"
     End Function
 
 End Module
