@@ -19,7 +19,6 @@ Public Class frmAbout
         End If
 
         Version.Text = Version.Text + " " & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.Revision
-        Version.Text = Version.Text
 
         Copyright.Text = My.Application.Info.Copyright
 

@@ -109,27 +109,26 @@ Public Class frmAggiornamentoSpese
 
     Private Sub cmdEsegui_Click(sender As Object, e As EventArgs) Handles cmdEsegui.Click
         Try
-            Dim soldrowhandles() As Integer = gvSpeseD.GetSelectedRows()
-            Dim ntestataList As List(Of String) = New List(Of String)(soldrowhandles.Length)
+            Dim SelRows() As Integer = gvSpeseD.GetSelectedRows()
             ' With no checked rows nothing is written.
-            If soldrowhandles.Length = 0 Then
+            If SelRows.Length = 0 Then
                 MsgBox("Nessun dato selezionato", MsgBoxStyle.Information, "Controllo:")
                 Exit Sub
             End If
             Dim CorrenteStr As String
             Dim NuovoValoreStr As String
-            Dim rs As DataRowView
+            Dim Rw As DataRowView
             Try
                 Pbar.Visible = True
                 ' The form stays disabled while the updates run, so the selection and options
                 ' cannot change mid-loop.
                 Me.Enabled = False
-                Pbar.Maximum = soldrowhandles.Length + 10
+                Pbar.Maximum = SelRows.Length + 10
             Catch ex As Exception
             End Try
 
-            For Each Numerici_item As Integer In soldrowhandles
-                rs = gvSpeseD.GetRow(Numerici_item)
+            For Each RowHandle As Integer In SelRows
+                Rw = gvSpeseD.GetRow(RowHandle)
                 If optTipoOperazione.Checked = True Then
                     If Len(cmbTipoOperazioneCorrente.Text) > 0 Then
                         If Len(cmbTipoOperazioneNuova.Text) > 0 Then
@@ -142,7 +141,7 @@ Public Class frmAggiornamentoSpese
                             ' The filter on the current flag means a selected document whose flag
                             ' differs from the "current" choice is left unchanged, with no
                             ' message.
-                            Base.Execute("UPDATE DOCUMENTOSPESA SET flagOperazione='" & NuovoValoreStr & "' WHERE CODICEAZ=" & CodAnaAzienda & " AND flagOperazione='" & CorrenteStr & "' AND Ntestata=" & rs("Ntestata") & "")
+                            Base.Execute("UPDATE DOCUMENTOSPESA SET flagOperazione='" & NuovoValoreStr & "' WHERE CODICEAZ=" & CodAnaAzienda & " AND flagOperazione='" & CorrenteStr & "' AND Ntestata=" & Rw("Ntestata") & "")
                         End If
                     End If
                 ElseIf OptSpesa.Checked = True Then
@@ -153,14 +152,14 @@ Public Class frmAggiornamentoSpese
                             ' Expense lines are matched to the document through Ntestataspesa
                             ' equal to its Ntestata, and only lines with the current expense type
                             ' change.
-                            Base.Execute("UPDATE SPESA SET tipoSpesa='" & NuovoValoreStr & "' WHERE CODICEAZ=" & CodAnaAzienda & " AND tipoSpesa='" & CorrenteStr & "' AND Ntestataspesa=" & rs("Ntestata") & "")
+                            Base.Execute("UPDATE SPESA SET tipoSpesa='" & NuovoValoreStr & "' WHERE CODICEAZ=" & CodAnaAzienda & " AND tipoSpesa='" & CorrenteStr & "' AND Ntestataspesa=" & Rw("Ntestata") & "")
                         End If
                     End If
 
                 ElseIf optSblocca.Checked = True Then
                     ' Unlocking ignores both combo groups and clears INVIATO for the whole
                     ' document.
-                    Base.Execute("UPDATE DOCUMENTOSPESA SET INVIATO=0 WHERE CODICEAZ=" & CodAnaAzienda & " AND Ntestata=" & rs("Ntestata") & "")
+                    Base.Execute("UPDATE DOCUMENTOSPESA SET INVIATO=0 WHERE CODICEAZ=" & CodAnaAzienda & " AND Ntestata=" & Rw("Ntestata") & "")
 
                 End If
                 ' Any error while moving the bar is ignored so the remaining rows are still

@@ -23,22 +23,22 @@ Partial Class frmConversioni
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.lblCconversioni = New System.Windows.Forms.Label()
+        Me.lblConversioni = New System.Windows.Forms.Label()
         Me.SuspendLayout()
         '
-        'lblCconversioni
+        'lblConversioni
         '
-        Me.lblCconversioni.Location = New System.Drawing.Point(13, 13)
-        Me.lblCconversioni.Name = "lblCconversioni"
-        Me.lblCconversioni.Size = New System.Drawing.Size(396, 41)
-        Me.lblCconversioni.TabIndex = 0
+        Me.lblConversioni.Location = New System.Drawing.Point(13, 13)
+        Me.lblConversioni.Name = "lblConversioni"
+        Me.lblConversioni.Size = New System.Drawing.Size(396, 41)
+        Me.lblConversioni.TabIndex = 0
         '
         'frmConversioni
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(421, 63)
-        Me.Controls.Add(Me.lblCconversioni)
+        Me.Controls.Add(Me.lblConversioni)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.MaximizeBox = False
         Me.Name = "frmConversioni"
@@ -48,6 +48,6 @@ Partial Class frmConversioni
 
     End Sub
 
-    Friend WithEvents lblCconversioni As System.Windows.Forms.Label
+    Friend WithEvents lblConversioni As System.Windows.Forms.Label
 End Class
 End Namespace

@@ -37,7 +37,7 @@ Public Class frmDocumento
                 DTSpesa.Columns.Add(Campo, GetType(String)).DefaultValue = ""
             Next
 
-            Rs.Open("SELECT * FROM DOCUMENTISENZASPESA WHERE NTESTATA=" & NTestata & " AND CODICEAZ=" & CodAnaAzienda, Base, 1, 1)
+            Rs.Open("SELECT * FROM DOCUMENTISENZASPESA WHERE NTESTATA=" & NTestata & " AND CODICEAZ=" & CodAnaAzienda, Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
             If Not Rs.EOF Then
                 NTestataDoc = NTestata
                 If IsDate(Rs("dataEmissione").Value) Then dtpDataEmissione.Value = Rs("dataEmissione").Value
@@ -54,7 +54,7 @@ Public Class frmDocumento
             End If
             Rs.Close()
 
-            Rs.Open("SELECT * FROM IDRIMBORSO WHERE NTESTATASPESA=" & NTestataDoc & " AND CODICEAZ=" & CodAnaAzienda, Base, 1, 1)
+            Rs.Open("SELECT * FROM IDRIMBORSO WHERE NTESTATASPESA=" & NTestataDoc & " AND CODICEAZ=" & CodAnaAzienda, Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
             If Not Rs.EOF Then
                 dtpDataRimborso.Value = Rs("DATAEMISSIONE").Value
                 txtDispositivoRimborso.Text = Rs("DISPOSITIVO").Value & ""
@@ -62,7 +62,7 @@ Public Class frmDocumento
             End If
             Rs.Close()
 
-            Rs.Open("SELECT * FROM SPESA WHERE NTESTATASPESA=" & NTestataDoc & " AND CODICEAZ=" & CodAnaAzienda, Base, 1, 1)
+            Rs.Open("SELECT * FROM SPESA WHERE NTESTATASPESA=" & NTestataDoc & " AND CODICEAZ=" & CodAnaAzienda, Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
             While Not Rs.EOF
                 Dim Riga As DataRow = DTSpesa.NewRow
                 For Each Colonna As DataColumn In DTSpesa.Columns
@@ -201,7 +201,7 @@ Public Class frmDocumento
         Dim Righe() As DataRow = DTSpesa.Select()
         Dim Operazione As String = Mid(cmbOperazione.Text, 1, 1)
         Try
-            Rs.Open("SELECT * FROM DOCUMENTOSPESA WHERE NTESTATA=" & NTestataDoc & " AND CODICEAZ=" & CodAnaAzienda, Base, 1, 3)
+            Rs.Open("SELECT * FROM DOCUMENTOSPESA WHERE NTESTATA=" & NTestataDoc & " AND CODICEAZ=" & CodAnaAzienda, Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
             If Rs.EOF Then
                 Rs.AddNew()
                 Rs("PROTOCOLLO").Value = ""
@@ -260,7 +260,7 @@ Public Class frmDocumento
     Private Sub NuovaRiga(ByVal Tabella As String, ByVal Campi As String, ByVal ParamArray Valori() As Object)
         Dim Rs As New ADODB.Recordset
         Dim Nomi() As String = Split(Campi)
-        Rs.Open("SELECT * FROM " & Tabella & " WHERE NTESTATASPESA=-1", Base, 1, 3)
+        Rs.Open("SELECT * FROM " & Tabella & " WHERE NTESTATASPESA=-1", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
         Rs.AddNew()
         Rs("CODICEAZ").Value = CodAnaAzienda
         Rs("NTESTATASPESA").Value = NTestataDoc

@@ -21,7 +21,7 @@ Public Class frmElenco
             DtpA.Enabled = False
         End If
     End Sub
-    Private Sub frmElencoD_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmElenco_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim Tmp As String
         Tmp = GetSetting("TesseraSanitariaMAMensile2024", "Costanti", "ListaAvvio", "")
 
@@ -47,16 +47,15 @@ Public Class frmElenco
             Dim Ds As New DataSet
             Dim Cmd As OleDbCommand
             Dim Tmp As String = ""
-            Dim TmpWhere As String = ""
             Dim StrConnessioneInterna As String
             ' The form is disabled during the load and re-enabled after the outer Try, so it comes
             ' back even when the query fails.
             Me.Enabled = False
             StrConnessioneInterna = GetSetting("Parcellazione", "Costanti", "Connessione", "")
-            Dim StrConnessionInternaMondoAbaco As String
-            StrConnessionInternaMondoAbaco = GetSetting("Gestionale", "Costanti", "Connessione", "")
-            Dim StrConnessionInternaAbacoUI As String
-            StrConnessionInternaAbacoUI = GetSetting("AbacoUI", "Costanti", "Connessione", "")
+            Dim StrConnessioneInternaMondoAbaco As String
+            StrConnessioneInternaMondoAbaco = GetSetting("Gestionale", "Costanti", "Connessione", "")
+            Dim StrConnessioneInternaAbacoUI As String
+            StrConnessioneInternaAbacoUI = GetSetting("AbacoUI", "Costanti", "Connessione", "")
             Cursor.Current = Cursors.WaitCursor
 
             ' With Tutte checked the date filter is dropped and every document of the company is
@@ -93,10 +92,10 @@ Public Class frmElenco
             If Len(StrConnessioneInterna) > 0 Then
                 ImportParcellazioneButton.Visibility = DevExpress.XtraBars.BarItemVisibility.Always
             End If
-            If Len(StrConnessionInternaMondoAbaco) > 0 Then
+            If Len(StrConnessioneInternaMondoAbaco) > 0 Then
                 ImportaGestionaleButton.Visibility = DevExpress.XtraBars.BarItemVisibility.Always
             End If
-            If Len(StrConnessionInternaAbacoUI) > 0 Then
+            If Len(StrConnessioneInternaAbacoUI) > 0 Then
                 ImportEnterprise.Visibility = DevExpress.XtraBars.BarItemVisibility.Always
             End If
 
@@ -106,11 +105,11 @@ Public Class frmElenco
                 ' Columns.Item(0) is PIVACOLUMN, the first column added in the designer and not
                 ' visible, so rows are sorted by PIVA descending. Reordering the designer's column
                 ' list changes the sort key.
-                Dim Raggruppa As New DevExpress.XtraGrid.Columns.GridColumnSortInfo(gvSpese.Columns.Item(0), DevExpress.Data.ColumnSortOrder.Descending)
+                Dim Ordinamento As New DevExpress.XtraGrid.Columns.GridColumnSortInfo(gvSpese.Columns.Item(0), DevExpress.Data.ColumnSortOrder.Descending)
 
                 gvSpese.ClearSorting()
                 gvSpese.SortInfo.Clear()
-                gvSpese.SortInfo.Add(Raggruppa)
+                gvSpese.SortInfo.Add(Ordinamento)
                 If gvSpese.RowCount > 0 Then
                     ' RWModIndex is a position taken before the reload, so after re-reading and
                     ' sorting it selects whatever row now sits there. Its initial value is 0, so
@@ -221,7 +220,7 @@ Public Class frmElenco
             If SelRows.Length = 0 Then Exit Sub
             ' Only the first selected row is edited, even when several are selected.
             Rw = gvSpese.GetRow(SelRows(0))
-            Call ConsSp.Open("SELECT * FROM DOCUMENTOSPESA WHERE NTESTATA=" & Rw(8) & " AND CODICEAZ=" & CodAnaAzienda & "", Base, 1, 1)
+            Call ConsSp.Open("SELECT * FROM DOCUMENTOSPESA WHERE NTESTATA=" & Rw(8) & " AND CODICEAZ=" & CodAnaAzienda & "", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
             If ConsSp.EOF = False Then
                 If Not IsDBNull(ConsSp.Fields("anomalia").Value) Then
                     If Len(ConsSp.Fields("anomalia").Value) > 0 Then
@@ -273,7 +272,7 @@ Public Class frmElenco
 
     Private Sub gvSpese_DoubleClick(sender As Object, e As EventArgs) Handles gvSpese.DoubleClick
         Dim e2 As DevExpress.Utils.DXMouseEventArgs = TryCast(e, DevExpress.Utils.DXMouseEventArgs)
-        Dim view As DevExpress.XtraGrid.Views.Grid.GridView = TryCast(TryCast(sender, DevExpress.XtraGrid.Views.Grid.GridView), DevExpress.XtraGrid.Views.Grid.GridView)
+        Dim view As DevExpress.XtraGrid.Views.Grid.GridView = TryCast(sender, DevExpress.XtraGrid.Views.Grid.GridView)
         ' Only double-clicks on a row or cell open the editor; headers and empty space do nothing.
         Dim hi As DevExpress.XtraGrid.Views.Grid.ViewInfo.GridHitInfo = view.CalcHitInfo(e2.Location)
         If hi.InRow OrElse hi.InRowCell Then Modifica()
@@ -283,7 +282,7 @@ Public Class frmElenco
         Try
             Dim SelRows() As Integer = gvSpese.GetSelectedRows
             Dim Rw As DataRowView
-            Dim NumerodiRiga As Long
+            Dim NTestata As Long
             Dim HAnomalie As Boolean
             If SelRows.Count = 0 Then Exit Sub
             ' Confirmation defaults to No, and a single answer covers all selected rows.
@@ -292,11 +291,10 @@ Public Class frmElenco
                 For I As Integer = 0 To SelRows.Count - 1
                     Rw = gvSpese.GetRow(SelRows(I))
                     HAnomalie = False
-                    NumerodiRiga = Rw(8)
+                    NTestata = Rw(8)
                     ConsInt = New ADODB.Recordset
-                    ' ADO cursor type 1 and lock type 1 are keyset and read-only; the recordset is
-                    ' only read for the anomaly and protocol checks.
-                    Call ConsInt.Open("SELECT * FROM DOCUMENTOSPESA WHERE " & "NTESTATA=" & NumerodiRiga & " AND CODICEAZ=" & CodAnaAzienda & "", Base, 1, 1)
+                    ' The recordset is only read for the anomaly and protocol checks.
+                    Call ConsInt.Open("SELECT * FROM DOCUMENTOSPESA WHERE " & "NTESTATA=" & NTestata & " AND CODICEAZ=" & CodAnaAzienda & "", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                     If ConsInt.EOF = False Then
                         If Not IsDBNull(ConsInt.Fields("anomalia").Value) Then
                             If Len(ConsInt.Fields("anomalia").Value) > 0 Then
@@ -324,10 +322,10 @@ Public Class frmElenco
                     ' The header row and its dependent rows in the other three tables are removed
                     ' under the same number, matched on NTESTATA here and on NTESTATASPESA below,
                     ' always within the current company.
-                    Base.Execute(StringaDelete & "DOCUMENTOSPESA WHERE" & " NTESTATA=" & NumerodiRiga & " AND CODICEAZ=" & CodAnaAzienda)
-                    Base.Execute(StringaDelete & "idDocumentoFiscale WHERE" & " NTESTATASPESA=" & NumerodiRiga & " AND CODICEAZ=" & CodAnaAzienda)
-                    Base.Execute(StringaDelete & "NumDOcumentoFiscale WHERE" & " NTESTATASPESA=" & NumerodiRiga & " AND CODICEAZ=" & CodAnaAzienda)
-                    Base.Execute(StringaDelete & "Spesa WHERE" & " NTESTATASPESA=" & NumerodiRiga & " AND CODICEAZ=" & CodAnaAzienda)
+                    Base.Execute(StringaDelete & "DOCUMENTOSPESA WHERE" & " NTESTATA=" & NTestata & " AND CODICEAZ=" & CodAnaAzienda)
+                    Base.Execute(StringaDelete & "idDocumentoFiscale WHERE" & " NTESTATASPESA=" & NTestata & " AND CODICEAZ=" & CodAnaAzienda)
+                    Base.Execute(StringaDelete & "NumDOcumentoFiscale WHERE" & " NTESTATASPESA=" & NTestata & " AND CODICEAZ=" & CodAnaAzienda)
+                    Base.Execute(StringaDelete & "Spesa WHERE" & " NTESTATASPESA=" & NTestata & " AND CODICEAZ=" & CodAnaAzienda)
 
                     Base.Close()
                     Base.Open()

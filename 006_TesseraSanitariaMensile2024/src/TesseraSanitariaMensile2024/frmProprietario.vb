@@ -44,7 +44,7 @@ Public Class frmProprietario
             cmbTipo.Items.Add("Biologi")
             cmbTipo.Text = "Medico"
             Dim rec As New ADODB.Recordset
-            rec.Open("SELECT * FROM PROPRIETARIO WHERE CODICEAZ=" & CodAnaAzienda & "", Base, 1, 1)
+            rec.Open("SELECT * FROM PROPRIETARIO WHERE CODICEAZ=" & CodAnaAzienda & "", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
             If Not rec.EOF Then
                 txtCodiceRegione.Text = rec("codiceRegione").Value
                 txtCodiceAsl.Text = rec("codiceAsl").Value
@@ -92,7 +92,7 @@ Public Class frmProprietario
             Dim inseriscinuovo As Boolean = False
             Dim rec As New ADODB.Recordset
             Dim TIPOLOGIA As String = ""
-            rec.Open("SELECT * FROM PROPRIETARIO WHERE CODICEAZ=" & CodAnaAzienda & "", Base, 1, 3)
+            rec.Open("SELECT * FROM PROPRIETARIO WHERE CODICEAZ=" & CodAnaAzienda & "", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
             If rec.EOF Then
                 rec.AddNew()
                 inseriscinuovo = True
@@ -133,7 +133,7 @@ Public Class frmProprietario
             End If
             If inseriscinuovo = False Then
                 rec = New ADODB.Recordset
-                rec.Open("SELECT TOP 1 * FROM DOCUMENTOSPESA WHERE CODICEAZ=" & CodAnaAzienda & "", Base, 1, 1)
+                rec.Open("SELECT TOP 1 * FROM DOCUMENTOSPESA WHERE CODICEAZ=" & CodAnaAzienda & "", Base, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                 If Not rec.EOF Then
                     If Len(TIPOLOGIA) > 0 Then
                         If TIPOLOGIA <> cmbTipo.Text Then
@@ -242,13 +242,13 @@ Public Class frmProprietario
 
     Private Sub txtCodiceRegione_ButtonClick(sender As System.Object, e As DevExpress.XtraEditors.Controls.ButtonPressedEventArgs) Handles txtCodiceRegione.ButtonClick
         Try
-            Dim fRadio As New frmRegioni
-            fRadio.ShowDialog(Me)
-            Dim Regione As String = fRadio.GetRegione
+            Dim fRegioni As New frmRegioni
+            fRegioni.ShowDialog(Me)
+            Dim Regione As String = fRegioni.GetRegione
             If Len(Regione) > 0 Then txtCodiceRegione.Text = Regione
             Try
-                fRadio.Close()
-                fRadio.Dispose()
+                fRegioni.Close()
+                fRegioni.Dispose()
             Catch ex As Exception
             End Try
         Catch ex As Exception

@@ -28,7 +28,7 @@ Partial Class frmRaccordoParcellazione
         Me.cmdSalvaEsci = New DevExpress.XtraEditors.SimpleButton()
         Me.grSpese = New DevExpress.XtraGrid.GridControl()
         Me.gvSpeseD = New DevExpress.XtraGrid.Views.Grid.GridView()
-        Me.CoduceColumn = New DevExpress.XtraGrid.Columns.GridColumn()
+        Me.CodiceColumn = New DevExpress.XtraGrid.Columns.GridColumn()
         Me.DescrizioneColumn = New DevExpress.XtraGrid.Columns.GridColumn()
         Me.tipoSpesaColumn = New DevExpress.XtraGrid.Columns.GridColumn()
         Me.cmbTipoSpesa = New DevExpress.XtraEditors.Repository.RepositoryItemComboBox()
@@ -78,7 +78,7 @@ Partial Class frmRaccordoParcellazione
         'gvSpeseD
         '
         Me.gvSpeseD.ActiveFilterEnabled = False
-        Me.gvSpeseD.Columns.AddRange(New DevExpress.XtraGrid.Columns.GridColumn() {Me.CoduceColumn, Me.DescrizioneColumn, Me.tipoSpesaColumn})
+        Me.gvSpeseD.Columns.AddRange(New DevExpress.XtraGrid.Columns.GridColumn() {Me.CodiceColumn, Me.DescrizioneColumn, Me.tipoSpesaColumn})
         Me.gvSpeseD.GridControl = Me.grSpese
         Me.gvSpeseD.Name = "gvSpeseD"
         Me.gvSpeseD.OptionsBehavior.ImmediateUpdateRowPosition = False
@@ -86,21 +86,21 @@ Partial Class frmRaccordoParcellazione
         Me.gvSpeseD.OptionsView.ShowGroupPanel = False
         Me.gvSpeseD.OptionsView.ShowIndicator = False
         '
-        'CoduceColumn
+        'CodiceColumn
         '
-        Me.CoduceColumn.AppearanceCell.Options.UseTextOptions = True
-        Me.CoduceColumn.AppearanceCell.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Center
-        Me.CoduceColumn.AppearanceCell.TextOptions.VAlignment = DevExpress.Utils.VertAlignment.Center
-        Me.CoduceColumn.AppearanceHeader.Options.UseTextOptions = True
-        Me.CoduceColumn.AppearanceHeader.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Center
-        Me.CoduceColumn.AppearanceHeader.TextOptions.VAlignment = DevExpress.Utils.VertAlignment.Center
-        Me.CoduceColumn.Caption = "Codice"
-        Me.CoduceColumn.FieldName = "Codice"
-        Me.CoduceColumn.Name = "CoduceColumn"
-        Me.CoduceColumn.OptionsColumn.AllowEdit = False
-        Me.CoduceColumn.Visible = True
-        Me.CoduceColumn.VisibleIndex = 0
-        Me.CoduceColumn.Width = 147
+        Me.CodiceColumn.AppearanceCell.Options.UseTextOptions = True
+        Me.CodiceColumn.AppearanceCell.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Center
+        Me.CodiceColumn.AppearanceCell.TextOptions.VAlignment = DevExpress.Utils.VertAlignment.Center
+        Me.CodiceColumn.AppearanceHeader.Options.UseTextOptions = True
+        Me.CodiceColumn.AppearanceHeader.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Center
+        Me.CodiceColumn.AppearanceHeader.TextOptions.VAlignment = DevExpress.Utils.VertAlignment.Center
+        Me.CodiceColumn.Caption = "Codice"
+        Me.CodiceColumn.FieldName = "Codice"
+        Me.CodiceColumn.Name = "CodiceColumn"
+        Me.CodiceColumn.OptionsColumn.AllowEdit = False
+        Me.CodiceColumn.Visible = True
+        Me.CodiceColumn.VisibleIndex = 0
+        Me.CodiceColumn.Width = 147
         '
         'DescrizioneColumn
         '
@@ -184,7 +184,7 @@ Partial Class frmRaccordoParcellazione
     Friend WithEvents PBar As System.Windows.Forms.ProgressBar
     Friend WithEvents grSpese As DevExpress.XtraGrid.GridControl
     Friend WithEvents gvSpeseD As DevExpress.XtraGrid.Views.Grid.GridView
-    Friend WithEvents CoduceColumn As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents CodiceColumn As DevExpress.XtraGrid.Columns.GridColumn
     Friend WithEvents DescrizioneColumn As DevExpress.XtraGrid.Columns.GridColumn
     Friend WithEvents tipoSpesaColumn As DevExpress.XtraGrid.Columns.GridColumn
     Friend WithEvents cmbTipoSpesa As DevExpress.XtraEditors.Repository.RepositoryItemComboBox

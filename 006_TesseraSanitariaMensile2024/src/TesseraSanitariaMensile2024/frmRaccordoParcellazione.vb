@@ -65,9 +65,9 @@ Public Class frmRaccordoParcellazione
 
             ' An empty text code selects the numeric company filter.
             If Len(CodAnaAziendaMAGAZ) = 0 Then
-                Rs.Open("SELECT * FROM ARTICOLI WHERE CODICEAZ=" & CodAnaAziendaMAG & " ORDER BY CODICEART", BaseMag, 1, 1)
+                Rs.Open("SELECT * FROM ARTICOLI WHERE CODICEAZ=" & CodAnaAziendaMAG & " ORDER BY CODICEART", BaseMag, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
             Else
-                Rs.Open("SELECT * FROM ARTICOLI WHERE CODICEAZ='" & Replace(CodAnaAziendaMAGAZ, "'", "''") & "' ORDER BY CODICEART", BaseMag, 1, 1)
+                Rs.Open("SELECT * FROM ARTICOLI WHERE CODICEAZ='" & Replace(CodAnaAziendaMAGAZ, "'", "''") & "' ORDER BY CODICEART", BaseMag, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
             End If
 
             Dim dr As DataRow
@@ -109,7 +109,6 @@ Public Class frmRaccordoParcellazione
     Private Sub cmdSalvaEsci_Click(sender As Object, e As EventArgs) Handles cmdSalvaEsci.Click
         Try
             Dim selection = Me.gvSpeseD.GetSelectedRows()
-            Dim dataIds As List(Of String) = New List(Of String)(selection.Length)
             Dim rowview As DataRowView
             Dim RsData As New ADODB.Recordset
 
@@ -146,11 +145,11 @@ Public Class frmRaccordoParcellazione
                 ' Must use the same company filter as the load: the numeric code when the text
                 ' code is empty, otherwise the quoted text code.
                 If Len(CodAnaAziendaMAGAZ) = 0 Then
-                    ' Opened with lock type 3 so Update can write; the load uses read-only lock
-                    ' type 1.
-                    RsData.Open("SELECT * FROM ARTICOLI WHERE CODICEART='" & Replace(rowview("CODICE").ToString(), "'", "''") & "' AND CODICEAZ=" & CodAnaAziendaMAG & "", BaseMag, 1, 3)
+                    ' Opened with an optimistic lock so Update can write; the load uses a read-only
+                    ' lock.
+                    RsData.Open("SELECT * FROM ARTICOLI WHERE CODICEART='" & Replace(rowview("CODICE").ToString(), "'", "''") & "' AND CODICEAZ=" & CodAnaAziendaMAG & "", BaseMag, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
                 Else
-                    RsData.Open("SELECT * FROM ARTICOLI WHERE CODICEART='" & Replace(rowview("CODICE").ToString(), "'", "''") & "' AND CODICEAZ='" & Replace(CodAnaAziendaMAGAZ, "'", "''") & "'", BaseMag, 1, 3)
+                    RsData.Open("SELECT * FROM ARTICOLI WHERE CODICEART='" & Replace(rowview("CODICE").ToString(), "'", "''") & "' AND CODICEAZ='" & Replace(CodAnaAziendaMAGAZ, "'", "''") & "'", BaseMag, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
                 End If
 
                 ' An article no longer found is skipped without error.
