@@ -4,7 +4,7 @@
 # then runs it under Mono with MONO_IOMAP=all.
 set -u
 cd "$(dirname "$0")"
-exe=006_TesseraSanitariaMensile2024/src/bin/Debug/TesseraSanitariaMensile2024.exe
+exe=TesseraSanitariaMensile2024/src/bin/Debug/TesseraSanitariaMensile2024.exe
 [ -f "$exe" ] || dotnet build TesseraSanitaria.slnx -nologo -v q -clp:ErrorsOnly || exit 1
 scripts/install-db.sh || exit 1
 . scripts/services.sh
